@@ -1,0 +1,50 @@
+Partial Class Form4
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
+    Friend WithEvents SerialPort1 As System.IO.Ports.SerialPort
+	Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
+	Friend WithEvents RadioButton1 As System.Windows.Forms.RadioButton
+	Friend WithEvents RadioButton3 As System.Windows.Forms.RadioButton
+	Friend WithEvents Label4 As System.Windows.Forms.Label
+	Friend WithEvents Label5 As System.Windows.Forms.Label
+	Friend WithEvents Label6 As System.Windows.Forms.Label
+	Friend WithEvents TextBox5 As System.Windows.Forms.TextBox
+	Friend WithEvents TextBox6 As System.Windows.Forms.TextBox
+	Friend WithEvents TextBox7 As System.Windows.Forms.TextBox
+	Friend WithEvents TextBox8 As System.Windows.Forms.TextBox
+	Friend WithEvents TextBox9 As System.Windows.Forms.TextBox
+	Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+	Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+	Friend WithEvents BackgroundWorker2 As System.ComponentModel.BackgroundWorker
+	Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+	Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
+	Friend WithEvents TrackBar1 As System.Windows.Forms.TrackBar
+	Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
+	Friend WithEvents TextBox10 As System.Windows.Forms.TextBox
+	Friend WithEvents TextBox11 As System.Windows.Forms.TextBox
+	Friend WithEvents TextBox12 As System.Windows.Forms.TextBox
+	Friend WithEvents TrackBar2 As System.Windows.Forms.TrackBar
+	Friend WithEvents TextBox13 As System.Windows.Forms.TextBox
+	Friend WithEvents TextBox14 As System.Windows.Forms.TextBox
+	Friend WithEvents TextBox15 As System.Windows.Forms.TextBox
+	Friend WithEvents TextBox16 As System.Windows.Forms.TextBox
+	Friend WithEvents TrackBar3 As System.Windows.Forms.TrackBar
+	Friend WithEvents TextBox17 As System.Windows.Forms.TextBox
+	Friend WithEvents TextBox18 As System.Windows.Forms.TextBox
+	Friend WithEvents TextBox19 As System.Windows.Forms.TextBox
+	Friend WithEvents TextBox20 As System.Windows.Forms.TextBox
+	Friend WithEvents TrackBar4 As System.Windows.Forms.TrackBar
+	Friend WithEvents TextBox21 As System.Windows.Forms.TextBox
+	Friend WithEvents TextBox22 As System.Windows.Forms.TextBox
+	Friend WithEvents TextBox23 As System.Windows.Forms.TextBox
+	Friend WithEvents TextBox24 As System.Windows.Forms.TextBox
+	Friend WithEvents TrackBar5 As System.Windows.Forms.TrackBar
+	Friend WithEvents TextBox25 As System.Windows.Forms.TextBox
+	Friend WithEvents TextBox26 As System.Windows.Forms.TextBox
+	Friend WithEvents TextBox27 As System.Windows.Forms.TextBox
+	Friend WithEvents TextBox28 As System.Windows.Forms.TextBox
+	Friend WithEvents TrackBar6 As System.Windows.Forms.TrackBar
+End Class
