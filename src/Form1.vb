@@ -2134,9 +2134,6 @@ Public Class Form1
                 If risho = 1 Then
                     risho_sec = risho_sec + 1
                     chakusho_kaisu = 0
-                ElseIf risho = 2 Then
-                    chakusho_kaisu = chakusho_kaisu + 1
-                    risho_sec = 0
                 End If
 
                 Risho_Mail_Flg = Try_Risho_Mail(risho_sec, Risho_Mail_Flg)

@@ -380,6 +380,22 @@ Partial Public Class Form4
         Return int_set
     End Function
     '-----------------------------------------------------------------------------
+    ' 関数名   : hex_int
+    ' 機能概要 : 16進数1文字を整数に変換
+    ' 返値     : Integer
+    '-----------------------------------------------------------------------------
+    Public Function hex_int(ByVal hex As String) As Integer
+        Return Convert.ToInt32(hex, 16)
+    End Function
+    '-----------------------------------------------------------------------------
+    ' 関数名   : Data_conv
+    ' 機能概要 : ゲイン値を10倍した3桁の文字列に変換 ("7.5" → "075")
+    ' 返値     : String
+    '-----------------------------------------------------------------------------
+    Public Function Data_conv(ByVal gain As String) As String
+        Return Format(CInt(CDbl(gain) * 10), "000")
+    End Function
+    '-----------------------------------------------------------------------------
     ' 関数名   : config_read_err
     ' 機能概要 : 設定読込エラー処理
     ' 返値     : Object
@@ -601,6 +617,24 @@ Partial Public Class Form4
         End If
 
         TrackBar5.Value = CInt(CDbl(TextBox24.Text) * 2)
+
+    End Sub
+
+    Private Sub trackBar6_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrackBar6.Scroll
+        TextBox28.Text = CStr(TrackBar6.Value / 2)
+    End Sub
+
+    Private Sub TextBox28_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+
+        If TextBox28.Text = "" Then
+            Exit Sub
+        End If
+        If CSng(TextBox28.Text) > 10 Or CSng(TextBox28.Text) < 0 Then
+            MsgBox(msg_String(164), , "err")
+            Exit Sub
+        End If
+
+        TrackBar6.Value = CInt(CDbl(TextBox28.Text) * 2)
 
     End Sub
 

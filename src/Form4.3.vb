@@ -3,7 +3,7 @@ Partial Public Class Form4
 
     Dim Return_X As String
     Dim cnt As Integer
-    Dim msg_String() As String
+    Dim msg_String(250) As String
 
     ''' <summary>
     ''' Sends the configuration and gain values over COM_System, which must be "SERIAL" or "UDP".

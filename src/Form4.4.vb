@@ -148,7 +148,7 @@ Partial Public Class Form4
         txbuf = "g"
         Return_X = "2"
         Return_X = Try_RS232C(txbuf)
-        s = "00111281281251250100100400400750800750800000Chr(13)"
+        s = "00111281281251250100100400400750800750800000" & Chr(13)
         txbuf = s
         Return_X = Try_RS232C(txbuf)
         ' Sends the same buffer up to 50 more times; a reply made of one to six "1" characters

@@ -20,8 +20,9 @@ Partial Public Class Form4
         msg_String(47) = Mid(msg_String(47), 4)
         msg_String(48) = Mid(msg_String(48), 4)
 
-        ' Entries that feed a control are left untrimmed in the array, except 148. Their leading
-        ' two characters remain a font size for later reads.
+        ' Entries that feed a control are left untrimmed in the array, except 146, 148, 150 and
+        ' 152, which the buttons compare with the boxes. The others' leading two characters remain
+        ' a font size for later reads.
         Button1.Text = Mid(msg_String(63), 4)
         ' The first two characters must be digits. "12 Save" gives 12. A shorter entry throws
         ' ArgumentOutOfRangeException. Non-numeric text throws InvalidCastException.
@@ -47,6 +48,7 @@ Partial Public Class Form4
         ComboBox1.Text = Mid(msg_String(146), 4)
         Dim ComboBox1_SIZE As Integer = CType(msg_String(146).Substring(0, 2), Integer)
         ComboBox1.Font = New System.Drawing.Font("MS UI Gothic", ComboBox1_SIZE)
+        msg_String(146) = Mid(msg_String(146), 4)
 
         msg_String(147) = Mid(msg_String(147), 4)
 
@@ -62,12 +64,14 @@ Partial Public Class Form4
         TextBox9.Text = Mid(msg_String(150), 4)
         Dim TextBox9_SIZE As Integer = CType(msg_String(150).Substring(0, 2), Integer)
         TextBox9.Font = New System.Drawing.Font("MS UI Gothic", TextBox9_SIZE)
+        msg_String(150) = Mid(msg_String(150), 4)
 
         msg_String(151) = Mid(msg_String(151), 4)
 
         TextBox1.Text = Mid(msg_String(152), 4)
         Dim TextBox1_SIZE As Integer = CType(msg_String(152).Substring(0, 2), Integer)
         TextBox1.Font = New System.Drawing.Font("MS UI Gothic", TextBox1_SIZE)
+        msg_String(152) = Mid(msg_String(152), 4)
 
         msg_String(153) = Mid(msg_String(153), 4)
         msg_String(154) = Mid(msg_String(154), 4)

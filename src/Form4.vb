@@ -51,6 +51,10 @@ Partial Public Class Form4
     Friend WithEvents Button5 As System.Windows.Forms.Button
     Friend WithEvents Label27 As System.Windows.Forms.Label
     Friend WithEvents Button6 As System.Windows.Forms.Button
+    Dim x_before As Integer
+    Dim y_before As Integer
+    Dim x_after As Integer
+    Dim y_after As Integer
 
     ''' <summary>
     ''' Workers are asked to stop before the form closes.
@@ -65,7 +69,7 @@ Partial Public Class Form4
 
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         LangConfigCHK()
 
@@ -316,6 +320,20 @@ Partial Public Class Form4
         Return msg_String(43)
     End Function
     ''' <summary>
+    ''' Form1.Try_UDP with Form4's ports. Every message waits for its reply, "000" too.
+    ''' </summary>
+    Public Function Try_UDP(ByVal sendMsg) As String
+        Dim enc As System.Text.Encoding = System.Text.Encoding.ASCII
+        Dim udpc As New UdpClient(UDPPortNo)
+        Dim destep As Net.IPEndPoint = Nothing
+        Dim arrByteWrite() As Byte = enc.GetBytes(sendMsg)
+
+        udpc.Send(arrByteWrite, arrByteWrite.Length, IPAddressText, Port_No)
+        Dim strResReadData As String = enc.GetString(udpc.Receive(destep))
+        udpc.Close()
+        Return strResReadData
+    End Function
+    ''' <summary>
     ''' Runs on the worker thread. The port is opened here, not in SERIAL_TSUSHIN, so an open
     ''' failure ends only this worker.
     ''' </summary>
@@ -362,6 +380,52 @@ Partial Public Class Form4
         Loop
 
 
+    End Sub
+
+    ''' <summary>
+    ''' UDP twin of BackgroundWorker1_DoWork.
+    ''' </summary>
+    Private Sub BackgroundWorker2_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
+        Return_X = Try_UDP("W020")
+        Do
+            If BackgroundWorker2.CancellationPending = True Then
+                e.Cancel = True
+                Exit Sub
+            End If
+            Return_X = Try_UDP("4")
+            BackgroundWorker2.ReportProgress(0)
+
+            Thread.Sleep(50)
+        Loop
+    End Sub
+
+    Private Sub BackgroundWorker2_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker2.RunWorkerCompleted
+        ' 例外が発生していたら
+        If Not e.Error Is Nothing Then
+            MsgBox(e.Error.Message, , msg_String(93))
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Draws the next piece of the live trace over the grid when Return_X is a 31-character
+    ''' reading: y from its pulse (characters 2 to 4), 4 px a beat up from the grid's bottom at 800,
+    ''' x on 10 px steps, back to 0 past the grid's 850. Other replies draw nothing.
+    ''' </summary>
+    Private Sub BackgroundWorker_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles BackgroundWorker1.ProgressChanged, BackgroundWorker2.ProgressChanged
+        If Return_X Is Nothing OrElse Return_X.Length <> 31 Then
+            Exit Sub
+        End If
+        If x_after >= 850 Then
+            x_after = 0
+        End If
+        x_before = x_after
+        y_before = y_after
+        x_after = x_after + 10
+        y_after = 800 - CInt(Return_X.Substring(1, 3)) * 4
+
+        Dim g As Graphics = PictureBox1.CreateGraphics()
+        g.DrawLine(System.Drawing.Pens.Red, x_before, y_before, x_after, y_after)
+        g.Dispose()
     End Sub
 
 
