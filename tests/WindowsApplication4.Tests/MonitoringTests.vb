@@ -37,7 +37,7 @@ Public Class MonitoringTests
                 readings.AddRange(Enumerable.Repeat(Reading("0", 0, 0), 8))
                 readings.Add(Reading("1", 71, 17))
                 Sensor(readings.ToArray())
-                LinkConfig("UDP", "RISHO_Sec", "2", "CHAKUSHO_Sec", "6",
+                LinkConfig("UDP", "RISHO_Sec", "2", "CHAKUSHO_Sec", "10",
                            "RISHO_Mail_Subject", "left-bed", "RISHO_Mail_msg", "first lineжsecond line",
                            "CHAKUSHO_Mail_Subject", "back-in-bed")
                 Dim f = MainForm()
@@ -50,8 +50,8 @@ Public Class MonitoringTests
                 Assert.True(Pump(Function() f.TextBox1.Text = Lang(48)))
                 Dim inBed As DateTime = DateTime.Now
                 Assert.True(Pump(Function() f.BackColor = Color.Cyan AndAlso Mailed("back-in-bed") = 1))
-                ' Six in-bed passes of at least 0.5 s each; counting a pass twice halves it.
-                Assert.True((DateTime.Now - inBed).TotalSeconds > 2.0)
+                ' Ten in-bed passes of at least 0.5 s each; counting a pass twice halves it.
+                Assert.True((DateTime.Now - inBed).TotalSeconds > 4.0)
                 Assert.Null(Field(f, "player"))
                 f.Button2.PerformClick()
             End Sub)
