@@ -5,8 +5,7 @@ Public Class Form2
 
     ''' <summary>
     ''' Shows what config.txt holds. The lines are read in the same order as Form1.kaishi reads
-    ''' them, because the file is read by position. A missing file leaves the fields empty, and
-    ''' Save then writes a new one.
+    ''' them, because the file is read by position.
     ''' </summary>
     Private Sub Form2_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         '分・秒の選択肢（0～59）
@@ -20,10 +19,6 @@ Public Class Form2
         ComboBox13.Items.AddRange(IO.Ports.SerialPort.GetPortNames())
 
         RadioButtonCOM.Checked = True
-        If Not File.Exists(".\config.txt") Then
-            Exit Sub
-        End If
-
         Dim cfs As New StreamReader(".\config.txt", Encoding.GetEncoding("utf-8"))
         '通信方法（COM、IP、UDP以外はCOMとして扱われる）
         Select Case ReadValue(cfs, "COM-IP")
@@ -84,14 +79,10 @@ Public Class Form2
     End Sub
 
     ''' <summary>
-    ''' Reads the next line and strips its key, as kaishi does. A missing line gives "".
+    ''' Reads the next line and strips its key, as kaishi does.
     ''' </summary>
     Private Function ReadValue(ByVal cfs As StreamReader, ByVal key As String) As String
-        Dim Readstr As String = cfs.ReadLine()
-        If Readstr Is Nothing Then
-            Return ""
-        End If
-        Return Readstr.Replace(key + ":", "")
+        Return cfs.ReadLine().Replace(key + ":", "")
     End Function
 
     ''' <summary>

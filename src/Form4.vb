@@ -412,7 +412,7 @@ Partial Public Class Form4
     ''' x on 10 px steps, back to 0 past the grid's 850. Other replies draw nothing.
     ''' </summary>
     Private Sub BackgroundWorker_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles BackgroundWorker1.ProgressChanged, BackgroundWorker2.ProgressChanged
-        If Return_X Is Nothing OrElse Return_X.Length <> 31 Then
+        If Return_X.Length <> 31 Then
             Exit Sub
         End If
         If x_after >= 850 Then
