@@ -68,12 +68,11 @@ Public Module Harness
                          failure = ex
                      Finally
                          ' A failed test leaves no monitoring running into the next one.
-                         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                             Dim main = TryCast(f, WindowsApplication4.Form1)
-                             If main IsNot Nothing AndAlso (main.BackgroundWorker1.IsBusy OrElse main.BackgroundWorker2.IsBusy OrElse main.BackgroundWorker3.IsBusy) Then main.Button2.PerformClick()
+                         For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(AddressOf Busy).ToList()
+                             If TypeOf f Is WindowsApplication4.Form1 Then CType(f, WindowsApplication4.Form1).Button2.PerformClick()
                              If TypeOf f Is WindowsApplication4.Form4 Then CType(f, WindowsApplication4.Form4).teishi()
                          Next
-                         Pump(Function() False, 1)
+                         Pump(Function() Not Application.OpenForms.Cast(Of Form)().Any(AddressOf Busy), 5)
                          closer.Dispose()
                          For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                              f.Dispose()
@@ -89,6 +88,14 @@ Public Module Harness
         Started.Clear()
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
+
+    ''' <summary>Whether one of the form's workers still runs.</summary>
+    Private Function Busy(f As Form) As Boolean
+        Dim main = TryCast(f, WindowsApplication4.Form1)
+        If main IsNot Nothing Then Return main.BackgroundWorker1.IsBusy OrElse main.BackgroundWorker2.IsBusy OrElse main.BackgroundWorker3.IsBusy
+        Dim setup = TryCast(f, WindowsApplication4.Form4)
+        Return setup IsNot Nothing AndAlso (setup.BackgroundWorker1.IsBusy OrElse setup.BackgroundWorker2.IsBusy)
+    End Function
 
     ''' <summary>Answers every open message box with its first button (OK or Yes).</summary>
     Private Sub CloseBoxes(sender As Object, e As EventArgs)
