@@ -22,5 +22,5 @@ python3 -u -m smtpd -n -c DebuggingServer "127.0.0.1:$mailport" > "$out/mail.log
 shim=$PWD/stubs/bin/ptyshim.so
 cd "$out"
 run=(mono WindowsApplication4.exe)
-[ -n "${DISPLAY:-}" ] || run=(xvfb-run -a -s "-screen 0 1800x1200x24" "${run[@]}")
+[ -n "${DISPLAY:-}" ] || run=(xvfb-run -a -s "-screen 0 1800x1200x24 -noreset" "${run[@]}")
 MONO_IOMAP=all LD_PRELOAD=$shim "${run[@]}" < /dev/null

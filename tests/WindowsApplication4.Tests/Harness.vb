@@ -29,14 +29,20 @@ Public Module Harness
     ''' </summary>
     Private ReadOnly Work As New System.Collections.Concurrent.BlockingCollection(Of Action)
     Private ReadOnly UiThread As Thread = StartUiThread()
+    Private UiFailure As Exception
 
     Private Function StartUiThread() As Thread
         Dim t As New Thread(Sub()
-                                ' As Application.Run does, so the workers report to this thread.
-                                SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
-                                For Each job In Work.GetConsumingEnumerable()
-                                    job()
-                                Next
+                                Try
+                                    ' As Application.Run does, so the workers report to this thread.
+                                    SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+                                    For Each job In Work.GetConsumingEnumerable()
+                                        job()
+                                    Next
+                                Catch ex As Exception
+                                    ' The test host ends such a thread without a word; Run reports it.
+                                    UiFailure = ex
+                                End Try
                             End Sub) With {.IsBackground = True}
         t.SetApartmentState(ApartmentState.STA)
         t.Start()
@@ -80,7 +86,9 @@ Public Module Harness
                          done.Set()
                      End Try
                  End Sub)
-        done.Wait()
+        While Not done.Wait(1000)
+            If Not UiThread.IsAlive Then Throw New Exception("the UI thread ended: " & UiFailure?.ToString())
+        End While
         For Each p In Started
             If Not p.HasExited Then p.Kill()
             p.WaitForExit()
