@@ -12,7 +12,7 @@ Public Class Form1
 
     ''' <summary>
     ''' Opened in append mode for the whole life of the form, and every valid reading adds a line.
-    ''' Only the two exit paths close it.
+    ''' The two exit paths close it, and so does Form1_FormClosed when the window is closed.
     ''' </summary>
     Private Log As New System.IO.StreamWriter(".\log.txt", True, System.Text.Encoding.GetEncoding("utf-8"))
     ''' <summary>
@@ -190,6 +190,10 @@ Public Class Form1
    
     Private Sub 設定ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles configToolStripMenu.Click
         Form2.Show()
+    End Sub
+
+    Private Sub Form1_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        Log.Close()
     End Sub
 
     ''' <summary>
@@ -457,6 +461,7 @@ Public Class Form1
         ' A value of 1 disables every alarm mail in Mail_Send; the screen colour and sound still
         ' change.
         MailCancel_flg = Integer.Parse(Readstr)
+        cfs.Close()
 
         ' Button2's visibility doubles as the monitoring state: the progress handlers ignore
         ' reports while it is hidden.
@@ -879,7 +884,7 @@ Public Class Form1
 
     ''' <summary>
     ''' Writes the command, then waits for the reply in Try_Read. On a write error it shows the
-    ''' message from the worker thread and returns Nothing instead of a reply.
+    ''' message from the worker thread and returns "" instead of a reply.
     ''' </summary>
     Function Try_RS232C(com) As String
         Dim sendmsg As String
@@ -891,7 +896,7 @@ Public Class Form1
             SerialPort1.Write(sendmsg)
         Catch excpt As Exception
             MsgBox(excpt.Message)
-            Exit Function
+            Return ("")
         End Try
 
         '　　　　応答確認
@@ -902,7 +907,8 @@ Public Class Form1
 
     ''' <summary>
     ''' Polls up to 100 times, 10 ms apart (about 1 s), and returns the first non-empty chunk, which
-    ''' can be only part of a reply. After the 100th empty poll it returns the msg_42 text.
+    ''' can be only part of a reply. After the 100th empty poll it returns the msg_42 text; a read
+    ''' error returns "".
     ''' </summary>
     Function Try_Read() As String
         Dim y As Integer
@@ -919,7 +925,7 @@ Public Class Form1
 
             Catch excpt As Exception
                 MsgBox(excpt.Message)
-                Exit Function
+                Return ("")
             End Try
             If y = 99 Then
                 answer = msg_42
@@ -1628,6 +1634,7 @@ Public Class Form1
             MsgBox(msg_55, , msg_56)
         End Try
         mailMsg.Dispose()
+        smtp.Dispose()
         Return (0)
     End Function
 
@@ -1926,9 +1933,10 @@ Public Class Form1
 
     ''' <summary>
     ''' Sends sendMsg as ASCII on the shared stream and returns Nothing for "000". For any other
-    ''' message it waits in 500 ms steps until bytes arrive, with no timeout; a pending cancel is
-    ''' not seen until then. It returns only what is available at that moment, so a reply split
-    ''' across packets comes back cut short, and the rest is read with the next reply.
+    ''' message it waits in 500 ms steps until bytes arrive, twice at most, as the serial link waits
+    ''' about 1 s; with no bytes by then it returns the msg_42 text. It returns only what is
+    ''' available at that moment, so a reply split across packets, or one that comes late, is read
+    ''' with the next reply.
     ''' </summary>
     Function Try_Socket(sendMsg) As String
         Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding("us-ascii")
@@ -1944,6 +1952,8 @@ Public Class Form1
 
         If sendMsg <> "000" Then
             'データを受信する
+            Dim y As Integer
+            strResReadData = msg_42
             Do
                 System.Threading.Thread.Sleep(500)
 
@@ -1956,7 +1966,8 @@ Public Class Form1
                     strResReadData = System.Text.Encoding.GetEncoding("us-ascii").GetString(arrByteRead)
                     Exit Do
                 End If
-            Loop
+                y = y + 1
+            Loop Until y = 2
         End If
 
         Return (strResReadData)
@@ -2017,6 +2028,7 @@ Public Class Form1
         'メールを送信する
         smtp.Send(mailMsg)
         mailMsg.Dispose()
+        smtp.Dispose()
         Return (0)
 
     End Function
@@ -2035,6 +2047,7 @@ Public Class Form1
         Dim strCommand As String
         'ファイルの読み込み行
         strCommand = cfs.ReadLine()
+        cfs.Close()
 
         If IP_FLG = 0 Then               'シリアルポートからの指示
 
@@ -2210,6 +2223,7 @@ Public Class Form1
         Dim strResReadData As String
         LocalPortNo = UDPPortNo
         udpc = New Net.Sockets.UdpClient(LocalPortNo)
+        udpc.Client.ReceiveTimeout = 1000
         ipAdd = IPAddressText
         port = PortNo
 
@@ -2220,11 +2234,15 @@ Public Class Form1
         udpc.Send(arrByteWrite, arrByteWrite.Length, ipAdd, port)
         If sendMsg <> "000" Then            ' エコーデータの読み込み
             destep = Nothing
-            ' Receive has no timeout: if no datagram reaches the local port, this call never
-            ' returns. The first datagram from any sender is taken as the reply, and destep
-            ' receives the sender's address without being checked.
-            arrByteRead = udpc.Receive(destep)
-            strResReadData = enc.GetString(arrByteRead)
+            ' Receive waits 1 s at most, as the serial link does; with no datagram by then the
+            ' msg_42 text is returned. The first datagram from any sender is taken as the reply,
+            ' and destep receives the sender's address without being checked.
+            Try
+                arrByteRead = udpc.Receive(destep)
+                strResReadData = enc.GetString(arrByteRead)
+            Catch ex As SocketException
+                strResReadData = msg_42
+            End Try
         Else
         End If
         udpc.Close()
@@ -2511,6 +2529,7 @@ Public Class Form1
             i = i + 1
 
         End While
+        langfs.Close()
 
         Return (0)
 

@@ -21,6 +21,7 @@ Public Module Harness
     Public Boxes As New List(Of String)
     Public Folder As String
     Private ReadOnly Started As New List(Of Process)
+    Private ReadOnly Devices As New List(Of UdpClient)
     Private Mail As New StringBuilder
 
     ''' <summary>
@@ -94,6 +95,10 @@ Public Module Harness
             p.WaitForExit()
         Next
         Started.Clear()
+        For Each d In Devices
+            d.Close()
+        Next
+        Devices.Clear()
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
@@ -179,6 +184,27 @@ Public Module Harness
         Dim stub As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SensorStub.exe")
         Start("mono", """" & stub & """ " & SensorPort & " " & b & " readings.txt")
         If Not Pump(Function() Answers(SensorPort), 20) Then Throw New Exception("the stand-in did not start")
+    End Sub
+
+    ''' <summary>
+    ''' A UDP device of the test's own on 127.0.0.1:port: each datagram gets reply(command) back,
+    ''' or nothing where that is Nothing.
+    ''' </summary>
+    Public Sub Device(port As Integer, reply As Func(Of String, String))
+        Dim udp As New UdpClient(New Net.IPEndPoint(Net.IPAddress.Loopback, port))
+        Devices.Add(udp)
+        Dim t As New Thread(Sub()
+                                Try
+                                    Do
+                                        Dim from As Net.IPEndPoint = Nothing
+                                        Dim answer As String = reply(Encoding.ASCII.GetString(udp.Receive(from)))
+                                        If answer IsNot Nothing Then udp.Send(Encoding.ASCII.GetBytes(answer), answer.Length, from)
+                                    Loop
+                                Catch ex As Exception
+                                    ' Closed at the end of the test.
+                                End Try
+                            End Sub) With {.IsBackground = True}
+        t.Start()
     End Sub
 
     ''' <summary>Starts Python's SMTP debugging server on loopback; Mails() is what it printed.</summary>

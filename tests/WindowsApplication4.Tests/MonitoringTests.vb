@@ -114,6 +114,59 @@ Public Class MonitoringTests
             End Sub)
     End Sub
 
+    <Fact>
+    Public Sub SerialWriteFails_ShowsBadDataAndStopEndsTheLoop()
+        Run(Sub()
+                Sensor(Reading("1", 72, 16))
+                LinkConfig("COM")
+                Dim f = MainForm()
+                f.Button1.PerformClick()
+                Assert.True(Pump(Function() f.TextBox2.Text = "072"))
+                ' As when the sensor is unplugged: every later write and read fails.
+                f.SerialPort1.Close()
+                Assert.True(Pump(Function() f.Label5.Text = Lang(46)))
+                f.Button2.PerformClick()
+                Assert.True(Pump(Function() Not f.BackgroundWorker1.IsBusy, 10))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UdpReplyLost_MonitoringGoesOnAndStopEndsIt()
+        Run(Sub()
+                Dim polls As Integer
+                ' The reply to the second "4" is lost.
+                Device(SensorPort, Function(c)
+                                       If c <> "4" Then Return "1"
+                                       polls += 1
+                                       Return If(polls = 2, Nothing, Reading("1", 70 + polls, 16))
+                                   End Function)
+                LinkConfig("UDP")
+                Dim f = MainForm()
+                f.Button1.PerformClick()
+                Assert.True(Pump(Function() f.TextBox2.Text = "073"))
+                f.Button2.PerformClick()
+                Assert.True(Pump(Function() Not f.BackgroundWorker3.IsBusy, 5))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TcpSensorSilent_TheRunEndsWithAnError()
+        Run(Sub()
+                Dim silent As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, SensorPort)
+                silent.Start()
+                Try
+                    LinkConfig("IP")
+                    Dim f = MainForm()
+                    f.Button1.PerformClick()
+                    Assert.True(Pump(Function() Not f.BackgroundWorker2.IsBusy, 10))
+                    Assert.True(Pump(Function() Boxes.Any(Function(b) b.Contains(Lang(58))), 5))
+                    f.Button2.PerformClick()
+                Finally
+                    silent.Stop()
+                End Try
+            End Sub)
+    End Sub
+
     ''' <summary>Breath: high from 30, low up to 8, each checked only when its time is set.</summary>
     <Theory>
     <InlineData("30", "1", "1", "3")>

@@ -47,6 +47,13 @@ Public Class StartTests
                 Assert.Equal(LocalUdpPort, Field(f, "UDPPortNo"))
                 Assert.Equal(0, Field(f, "MailCancel_flg"))
                 f.Button2.PerformClick()
+
+                ' A start leaves config.txt free to be saved again.
+                f.configToolStripMenu.PerformClick()
+                s = Application.OpenForms.OfType(Of WindowsApplication4.Form2)().Single()
+                s.TextBox6.Text = "Left"
+                s.ButtonSave.PerformClick()
+                Assert.Contains("RISHO_Mail_Subject:Left", File.ReadAllLines("config.txt"))
             End Sub)
     End Sub
 
