@@ -94,7 +94,7 @@ Partial Public Class Form4
             If COM_System = "SERIAL" Then
                 Return_X = Try_RS232C("0")
             ElseIf COM_System = "UDP" Then
-                Return_X = Try_UDP(id_no_txt)
+                Return_X = Try_UDP("0")
             End If
 
             ' The body ends by setting Return_X to "0", so this loop runs at most once.
@@ -231,11 +231,6 @@ Partial Public Class Form4
             speed_set = CSng((Return_X.Substring(47, 1) + "." + Return_X.Substring(49, 1)))
             TextBox24.Text = CStr(int_set + speed_set)
 
-            ' The slider counts half steps, so 5.5 becomes 11. Value is set before the range
-            ' check, so a reading outside the slider's Minimum to Maximum throws here first.
-            ' Setting Value in code raises no Scroll event, so the text box is not rewritten.
-            TrackBar5.Value = CInt(CSng(TextBox24.Text) * 2)
-
             ' A value over 10 stops the read. config_read_err sends "u" and waits 25 seconds, and
             ' the remaining fields and the closing log line are skipped.
             If CDbl(TextBox24.Text) > 10 Then
@@ -243,16 +238,21 @@ Partial Public Class Form4
                 Exit Function
             End If
 
+            ' The slider counts half steps, so 5.5 becomes 11. Value is set after the range check,
+            ' so it stays within the slider's 0 to 20. Setting Value in code raises no Scroll
+            ' event, so the text box is not rewritten.
+            TrackBar5.Value = CInt(CSng(TextBox24.Text) * 2)
+
             int_set = CSng((Return_X.Substring(51, 2)))
             speed_set = CSng((Return_X.Substring(53, 1) + "." + Return_X.Substring(55, 1)))
             TextBox28.Text = CStr(int_set + speed_set)
-
-            TrackBar6.Value = CInt(CSng(TextBox28.Text) * 2)
 
             If CDbl(TextBox28.Text) > 10 Then
                 config_read_err(COM_System)
                 Exit Function
             End If
+
+            TrackBar6.Value = CInt(CSng(TextBox28.Text) * 2)
 
             ' The reply holds a whole part and a hundredths part, and (a*2 + b/50)/2 equals a +
             ' b/100. For "004" then "050", (8 + 1)/2 gives 4.5.
@@ -260,45 +260,45 @@ Partial Public Class Form4
             speed_set = CSng(Integer.Parse(Return_X.Substring(60, 3)) / 50)
             TextBox4.Text = CStr((int_set + speed_set) / 2)
 
-            TrackBar1.Value = CInt(CSng(TextBox4.Text) * 2)
-
             If CDbl(TextBox4.Text) > 10 Then
                 config_read_err(COM_System)
                 Exit Function
             End If
 
+            TrackBar1.Value = CInt(CSng(TextBox4.Text) * 2)
+
             int_set = Integer.Parse(Return_X.Substring(63, 3)) * 2
             speed_set = CSng(Integer.Parse(Return_X.Substring(66, 3)) / 50)
             TextBox16.Text = CStr((int_set + speed_set) / 2)
-
-            TrackBar3.Value = CInt(CSng(TextBox16.Text) * 2)
 
             If CDbl(TextBox16.Text) > 10 Then
                 config_read_err(COM_System)
                 Exit Function
             End If
 
+            TrackBar3.Value = CInt(CSng(TextBox16.Text) * 2)
+
             int_set = Integer.Parse(Return_X.Substring(69, 3)) * 2
             speed_set = CSng(Integer.Parse(Return_X.Substring(72, 3)) / 50)
             TextBox12.Text = CStr((int_set + speed_set) / 2)
-
-            TrackBar2.Value = CInt(CSng(TextBox12.Text) * 2)
 
             If CDbl(TextBox12.Text) > 10 Then
                 config_read_err(COM_System)
                 Exit Function
             End If
 
+            TrackBar2.Value = CInt(CSng(TextBox12.Text) * 2)
+
             int_set = Integer.Parse(Return_X.Substring(75, 3)) * 2
             speed_set = CSng(Integer.Parse(Return_X.Substring(78, 3)) / 50)
             TextBox20.Text = CStr((int_set + speed_set) / 2)
-
-            TrackBar4.Value = CInt(CSng(TextBox20.Text) * 2)
 
             If CDbl(TextBox20.Text) > 10 Then
                 config_read_err(COM_System)
                 Exit Function
             End If
+
+            TrackBar4.Value = CInt(CSng(TextBox20.Text) * 2)
 
         End If
 
@@ -432,7 +432,7 @@ Partial Public Class Form4
             teishi()
 
             'SerialPort1が開いていればClose
-            If RadioButton1.Checked = True Then
+            If SerialPort1.IsOpen Then
 
                 SerialPort1.Close()
             End If
@@ -484,19 +484,18 @@ Partial Public Class Form4
                 Exit Sub
             End If
 
-            If TextBox9.Text = "" Or TextBox9.Text = msg_String(150) Then
+            If TextBox9.Text = "" Or TextBox9.Text = msg_String(150) Or Not IsNumeric(TextBox9.Text) Then
                 MsgBox(msg_String(151), , msg_String(78))
                 TextBox9.Focus()
                 Exit Sub
             End If
 
-            If TextBox1.Text = "" Or TextBox1.Text = msg_String(152) Then
+            If TextBox1.Text = "" Or TextBox1.Text = msg_String(152) Or Not IsNumeric(TextBox1.Text) Then
                 MsgBox(msg_String(153), , msg_String(78))
                 TextBox1.Focus()
                 Exit Sub
             Else
-                ' CInt throws on non-numeric text. The empty and placeholder cases are caught
-                ' above.
+                ' The empty, placeholder and non-numeric cases are caught above.
                 UDPPortNo = CInt(TextBox1.Text)
             End If
 

@@ -65,13 +65,15 @@ Partial Public Class Form4
             TextBox32.Focus()
             Return (0)
         Else
-            ' One character gets two zeros and two characters get one, e.g. "7" becomes "007" and
-            ' "42" becomes "042".
+            ' One character gets two zeros, two characters get one and three stay, e.g. "7" becomes
+            ' "007" and "42" becomes "042".
             Select Case TextBox32.Text.Length - 1
                 Case 0
                     G2_RV = "00" & TextBox32.Text
                 Case 1
                     G2_RV = "0" & TextBox32.Text
+                Case 2
+                    G2_RV = TextBox32.Text
             End Select
         End If
 
@@ -85,6 +87,8 @@ Partial Public Class Form4
                     G1_RV = "00" & TextBox31.Text
                 Case 1
                     G1_RV = "0" & TextBox31.Text
+                Case 2
+                    G1_RV = TextBox31.Text
             End Select
         End If
 
@@ -112,8 +116,15 @@ Partial Public Class Form4
 
         Return_X = "2"
         Set_Cmd = "W"
-        ' There is no retry cap; the loop ends only when the reply is "0" or "1".
+        ' The loop ends when the reply is "0" or "1"; after 60 other replies the write gives up, as
+        ' the M loop below does.
+        cnt = 0
         While Return_X <> "0" And Return_X <> "1"
+            cnt = cnt + 1
+            If cnt > 60 Then
+                MsgBox(msg_String(157), vbOKOnly, msg_String(158))
+                Exit Function
+            End If
             Select Case COM_System
                 Case "SERIAL"
                     Return_X = Try_RS232C(Set_Cmd)
@@ -125,8 +136,14 @@ Partial Public Class Form4
         'コンフィグWならば、何もなかった事を示す「020」に書き込む
         Set_Cmd = "020"
         Return_X = "2"
-        ' Besides "0" and "1", the replies "11" and "111" also end this step.
+        ' Besides "0" and "1", the replies "11" and "111" also end this step, with the same cap.
+        cnt = 0
         While Return_X <> "0" And Return_X <> "111" And Return_X <> "1" And Return_X <> "11"
+            cnt = cnt + 1
+            If cnt > 60 Then
+                MsgBox(msg_String(157), vbOKOnly, msg_String(158))
+                Exit Function
+            End If
             Select Case COM_System
                 Case "SERIAL"
                     Return_X = Try_RS232C(Set_Cmd)
@@ -272,10 +289,13 @@ Partial Public Class Form4
 
             Set_Cmd = "g" & Value
             Return_X = "2"
-            ' Only "1", "11" or "111" ends the loop. cnt is counted but never checked, so there is
-            ' no retry cap.
+            ' Only "1", "11" or "111" ends the loop; after 60 other replies the write gives up.
             While Return_X <> "1" And Return_X <> "11" And Return_X <> "111"
                 cnt = cnt + 1
+                If cnt > 60 Then
+                    MsgBox(msg_String(157), vbOKOnly, msg_String(158))
+                    Exit Function
+                End If
                 Select Case COM_System
                     Case "SERIAL"
                         Return_X = Try_RS232C(Set_Cmd)
@@ -303,10 +323,15 @@ Partial Public Class Form4
             Set_Cmd = "S" & Value
             'ゲイン値書き込みを行う
             Return_X = "2"
-            ' Same retry rule as the g loop: there is no cap, and a "0" is sent after each
+            ' Same retry rule as the g loop: 60 tries at most, and a "0" is sent after each
             ' rejected reply.
+            cnt = 0
             While Return_X <> "1" And Return_X <> "11" And Return_X <> "111"
                 cnt = cnt + 1
+                If cnt > 60 Then
+                    MsgBox(msg_String(157), vbOKOnly, msg_String(158))
+                    Exit Function
+                End If
                 Select Case COM_System
                     Case "SERIAL"
                         Return_X = Try_RS232C(Set_Cmd)

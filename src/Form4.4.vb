@@ -14,12 +14,12 @@ Partial Public Class Form4
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Dim COM_System As String
-        ' When Button2 shows "切断" the link is live, so it is set back to "接続", teishi runs and the
-        ' serial port is closed before new settings are written.
-        If Button2.Text = "切断" Then
-            Button2.Text = "接続"
+        ' When Button2 shows msg_String(149) the link is live, so it is set back to msg_String(148),
+        ' teishi runs and the serial port is closed before new settings are written.
+        If Button2.Text = msg_String(149) Then
+            Button2.Text = msg_String(148)
             teishi()
-            If RadioButton1.Checked = True Then
+            If SerialPort1.IsOpen Then
                 SerialPort1.Close()
             End If
         End If
@@ -60,18 +60,17 @@ Partial Public Class Form4
                 TextBox8.Focus()
                 Exit Sub
             End If
-            If TextBox9.Text = "" Or TextBox9.Text = msg_String(150) Then  'IP_Port
+            If TextBox9.Text = "" Or TextBox9.Text = msg_String(150) Or Not IsNumeric(TextBox9.Text) Then  'IP_Port
                 MsgBox(msg_String(151), MsgBoxStyle.OkOnly, msg_String(77))
                 TextBox9.Focus()
                 Exit Sub
             End If
-            If TextBox1.Text = "" Or TextBox1.Text = msg_String(152) Then    'UDP_PORT
+            If TextBox1.Text = "" Or TextBox1.Text = msg_String(152) Or Not IsNumeric(TextBox1.Text) Then    'UDP_PORT
                 MsgBox(msg_String(152), MsgBoxStyle.OkOnly, msg_String(77))
                 TextBox1.Focus()
                 Exit Sub
             End If
-            ' Implicit String to Integer conversion throws InvalidCastException if the box holds
-            ' non-numeric text.
+            ' Both port boxes hold numbers here, so the implicit conversions do not throw.
             UDPPortNo = TextBox1.Text
             IPAddressText = TextBox5.Text + "." + TextBox6.Text + "." + TextBox7.Text + "." + TextBox8.Text
             Port_No = TextBox9.Text
@@ -190,7 +189,7 @@ Partial Public Class Form4
         If Button2.Text = msg_String(149) Then
             Button2.Text = msg_String(148)
             teishi()
-            If RadioButton1.Checked = True Then
+            If SerialPort1.IsOpen Then
                 SerialPort1.Close()
             End If
         End If
@@ -231,11 +230,11 @@ Partial Public Class Form4
                 TextBox8.Focus()
                 Exit Sub
             End If
-            If TextBox9.Text = "" Or TextBox9.Text = msg_String(150) Then  'IP_Port
+            If TextBox9.Text = "" Or TextBox9.Text = msg_String(150) Or Not IsNumeric(TextBox9.Text) Then  'IP_Port
                 MsgBox(msg_String(151), MsgBoxStyle.OkOnly, msg_String(78))
                 Exit Sub
             End If
-            If TextBox1.Text = "" Or TextBox1.Text = msg_String(152) Then    'UDP_PORT
+            If TextBox1.Text = "" Or TextBox1.Text = msg_String(152) Or Not IsNumeric(TextBox1.Text) Then    'UDP_PORT
                 MsgBox(msg_String(153), MsgBoxStyle.OkOnly, msg_String(78))
                 Exit Sub
             End If
@@ -263,15 +262,6 @@ Partial Public Class Form4
     End Sub
 
     Public Function Study(ByVal COM_System) As String
-        ' The buttons and radio buttons stay hidden until one of the finishing branches below
-        ' shows them again.
-        Button1.Visible = False
-        Button2.Visible = False
-        Button3.Visible = False
-        Button4.Visible = False
-        Button5.Visible = False
-        RadioButton1.Visible = False
-        RadioButton3.Visible = False
         If COM_System = "SERIAL" Then
             Try
                 ' If the port is already open, the message is shown and the sequence continues on
@@ -292,6 +282,15 @@ Partial Public Class Form4
         ElseIf COM_System = "UDP" Then
 
         End If
+        ' Once the port is open, the buttons and radio buttons stay hidden until one of the
+        ' finishing branches below shows them again.
+        Button1.Visible = False
+        Button2.Visible = False
+        Button3.Visible = False
+        Button4.Visible = False
+        Button5.Visible = False
+        RadioButton1.Visible = False
+        RadioButton3.Visible = False
 
 
         Dim txbuf As String
@@ -302,8 +301,11 @@ Partial Public Class Form4
         txbuf = "W"
 
 
-        ' Only "0" or "1" ends this loop; any other reply resends "W".
-        While Return_X <> "0" And Return_X <> "1"
+        ' Only "0" or "1" ends this loop; any other reply resends "W", 60 times at most. A sensor
+        ' that does not answer then fails at "b" below.
+        cnt = 0
+        While Return_X <> "0" And Return_X <> "1" And cnt < 60
+            cnt = cnt + 1
             If COM_System = "SERIAL" Then
                 Return_X = Try_RS232C(txbuf)
             ElseIf COM_System = "UDP" Then
@@ -319,8 +321,10 @@ Partial Public Class Form4
         Return_X = "2"
 
 
-        ' "000" is resent until the reply is "0", "1" or "111".
-        While Return_X <> "0" And Return_X <> "111" And Return_X <> "1"
+        ' "000" is resent until the reply is "0", "1" or "111", 60 times at most.
+        cnt = 0
+        While Return_X <> "0" And Return_X <> "111" And Return_X <> "1" And cnt < 60
+            cnt = cnt + 1
             If COM_System = "SERIAL" Then
                 Return_X = Try_RS232C(txbuf)
             ElseIf COM_System = "UDP" Then
@@ -371,8 +375,10 @@ Partial Public Class Form4
             Exit Function
         End If
         Return_X = "2"
-        ' "S" is resent until the reply is "0" or "1".
-        While (Return_X <> "0" And Return_X <> "1")
+        ' "S" is resent until the reply is "0" or "1", 60 times at most.
+        cnt = 0
+        While (Return_X <> "0" And Return_X <> "1" And cnt < 60)
+            cnt = cnt + 1
             txbuf = "S"
             If COM_System = "SERIAL" Then
                 Return_X = Try_RS232C(txbuf)
@@ -380,9 +386,9 @@ Partial Public Class Form4
                 Return_X = Try_UDP(txbuf)
             End If
         End While
-        ' "0" restores the controls and shows message 180; "1" closes the port, rereads the
-        ' settings and shows message 183.
-        If Return_X = "0" Then
+        ' Any reply but "1" restores the controls and shows message 180; "1" closes the port,
+        ' rereads the settings and shows message 183.
+        If Return_X <> "1" Then
             Button1.Visible = True
             Button2.Visible = True
             Button3.Visible = True
@@ -482,6 +488,7 @@ Partial Public Class Form4
             msg_String(counter) = Mid(CF, 10)
             counter = counter + 1
         End While
+        sr.Close()
 
 
         Return (0)

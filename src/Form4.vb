@@ -121,8 +121,7 @@ Partial Public Class Form4
 
                 Button2.Text = msg_String(148)
                 cnt = 0
-                ' Cancellation is only requested; the port may close while the worker still uses
-                ' it.
+                ' teishi returns once the worker has ended, so the port is closed after its last use.
                 teishi()
                 If RadioButton1.Checked = True Then
                     SerialPort1.Close()
@@ -149,11 +148,11 @@ Partial Public Class Form4
                 MsgBox(msg_String(185), , msg_String(78))
                 Exit Sub
             End If
-            If TextBox9.Text = "" Or TextBox9.Text = msg_String(150) Then
+            If TextBox9.Text = "" Or TextBox9.Text = msg_String(150) Or Not IsNumeric(TextBox9.Text) Then
                 MsgBox(msg_String(151), , msg_String(78))
                 Exit Sub
             End If
-            If TextBox1.Text = "" Or TextBox1.Text = msg_String(152) Then
+            If TextBox1.Text = "" Or TextBox1.Text = msg_String(152) Or Not IsNumeric(TextBox1.Text) Then
                 MsgBox(msg_String(153), , msg_String(78))
                 Exit Sub
             End If
@@ -174,7 +173,8 @@ Partial Public Class Form4
                 Button2.Text = msg_String(148)
                 cnt = 0
                 teishi()
-                If RadioButton1.Checked = True Then
+                ' A serial run started before the UDP option was chosen is closed too.
+                If SerialPort1.IsOpen Then
                     SerialPort1.Close()
                 End If
                 Exit Sub
@@ -192,7 +192,7 @@ Partial Public Class Form4
         Me.Refresh()
 
         g.DrawLine(System.Drawing.Pens.Black, 0, 0, 850, 0)
-        g.DrawLine(System.Drawing.Pens.Black, 1200, 0, 850, 800)
+        g.DrawLine(System.Drawing.Pens.Black, 850, 0, 850, 800)
         g.DrawLine(System.Drawing.Pens.Black, 0, 0, 0, 800)
         g.DrawLine(System.Drawing.Pens.Black, 0, 800, 850, 800)
 
@@ -217,12 +217,12 @@ Partial Public Class Form4
         g.DrawLine(System.Drawing.Pens.Black, 840, 0, 840, 800)
         g.DrawLine(System.Drawing.Pens.Black, 960, 0, 960, 800)
         g.DrawLine(System.Drawing.Pens.Black, 1080, 0, 1080, 800)
-
+        g.Dispose()
 
     End Sub
     ''' <summary>
-    ''' Only requests cancellation and returns at once; it does not wait for the workers to end, so
-    ''' a worker can still be inside a read or write when this returns.
+    ''' Requests cancellation, then waits until the workers have ended, so no worker is inside a
+    ''' read or write when this returns. The form is disabled meanwhile, so no click starts one.
     ''' </summary>
     Public Function teishi()
 
@@ -235,6 +235,12 @@ Partial Public Class Form4
 
             BackgroundWorker2.CancelAsync()
         End If
+        Do While BackgroundWorker1.IsBusy Or BackgroundWorker2.IsBusy
+            Me.Enabled = False
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop
+        Me.Enabled = True
 
 
     End Function
@@ -294,7 +300,8 @@ Partial Public Class Form4
 
     ''' <summary>
     ''' Polls the receive buffer up to 100 times, 10 ms apart, so about 1 s at most. Returns the
-    ''' first non-empty chunk, which may hold only part of a reply.
+    ''' first non-empty chunk, which may hold only part of a reply. A read error is shown once and
+    ''' returns "".
     ''' </summary>
     Public Function Try_Read() As String
 
@@ -307,6 +314,7 @@ Partial Public Class Form4
                 End If
             Catch ex As Exception 'シリアルポートが開かれていないときなどに例外がスローされる。
                 MsgBox(ex.Message)
+                Return ""
             End Try
             ' On the last attempt the msg_String(42) text is returned in place of a reply, so
             ' callers cannot tell it apart from received text.
@@ -320,16 +328,22 @@ Partial Public Class Form4
         Return msg_String(43)
     End Function
     ''' <summary>
-    ''' Form1.Try_UDP with Form4's ports. Every message waits for its reply, "000" too.
+    ''' Form1.Try_UDP with Form4's ports. Every message waits for its reply, "000" too, 1 s at most;
+    ''' with no reply by then it returns the msg_String(42) text.
     ''' </summary>
     Public Function Try_UDP(ByVal sendMsg) As String
         Dim enc As System.Text.Encoding = System.Text.Encoding.ASCII
         Dim udpc As New UdpClient(UDPPortNo)
         Dim destep As Net.IPEndPoint = Nothing
         Dim arrByteWrite() As Byte = enc.GetBytes(sendMsg)
+        Dim strResReadData As String = msg_String(42)
 
+        udpc.Client.ReceiveTimeout = 1000
         udpc.Send(arrByteWrite, arrByteWrite.Length, IPAddressText, Port_No)
-        Dim strResReadData As String = enc.GetString(udpc.Receive(destep))
+        Try
+            strResReadData = enc.GetString(udpc.Receive(destep))
+        Catch ex As SocketException
+        End Try
         udpc.Close()
         Return strResReadData
     End Function

@@ -57,20 +57,71 @@ Public Class Form4Tests
                 s.TextBox10.Text = "12"
                 s.TextBox23.Text = "7"
                 s.TextBox32.Text = "42"
+                s.TextBox31.Text = "120"
                 s.TextBox24.Text = "6.5"
                 s.TextBox4.Text = "0.5"
                 s.TextBox20.Text = "10"
                 s.Button4.PerformClick()
                 Assert.True(Saw(169))
-                Assert.Equal("100012010100003010100007005030000042", File.ReadAllLines("Err.ini")(0))
+                Assert.Equal("100012010100003010100007005120000042", File.ReadAllLines("Err.ini")(0))
                 Assert.StartsWith("0011128128125125010010" & "065040005080075100" & "0000" & vbCr, File.ReadAllText("gain.ini"))
 
                 s.TextBox10.Text = ""
                 s.TextBox24.Text = ""
                 s.Button3.PerformClick()
-                Assert.Equal({"12", "7", "42"}, {s.TextBox10.Text, s.TextBox23.Text, s.TextBox32.Text})
+                Assert.Equal({"12", "7", "42", "120"}, {s.TextBox10.Text, s.TextBox23.Text, s.TextBox32.Text, s.TextBox31.Text})
                 Assert.Equal({"6.5", "4", "0.5", "8", "7.5", "10"},
                              {s.TextBox24.Text, s.TextBox28.Text, s.TextBox4.Text, s.TextBox16.Text, s.TextBox12.Text, s.TextBox20.Text})
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WriteSettings_InEnglishWhileTheSerialLiveViewRuns_StopsItFirst()
+        Run(Sub()
+                Sensor(Reading("1", 72, 16))
+                File.WriteAllLines("currentlang.txt", {"CurretLANG:English,English.txt", "日本語,Japanese.txt", "English,English.txt"})
+                Dim s = OpenForm4("COM")
+                s.Button3.PerformClick()
+                s.Button2.PerformClick()
+                Assert.True(Pump(Function() CInt(Field(s, "x_after")) >= 30))
+                s.Button4.PerformClick()
+                Assert.Contains(Boxes, Function(b) b.EndsWith("|" & Lang(169, "English.txt")))
+                Assert.Equal(Lang(148, "English.txt"), s.Button2.Text)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ReadSettings_GainOverTenFromTheSensor_IsReportedAsOutOfRange()
+        Run(Sub()
+                Sensor(Reading("1", 72, 16))
+                Dim s = OpenForm4("UDP")
+                s.Button3.PerformClick()
+                s.TextBox24.Text = "12"
+                s.Button4.PerformClick()
+                s.Button3.PerformClick()
+                Assert.True(Saw(162))
+                Assert.Equal(8, s.TrackBar5.Value)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WriteSettings_GainNeverAccepted_GivesUpWithNoAnswerMessage()
+        Run(Sub()
+                Sensor(Reading("1", 72, 16))
+                ' Passes every command on to the stand-in but answers each gain write with "0".
+                Device(SensorPort + 3, Function(c)
+                                           If c.StartsWith("g") Then Return "0"
+                                           Using u As New Net.Sockets.UdpClient()
+                                               u.Send(Text.Encoding.ASCII.GetBytes(c), c.Length, "127.0.0.1", SensorPort)
+                                               Return Text.Encoding.ASCII.GetString(u.Receive(Nothing))
+                                           End Using
+                                       End Function)
+                Dim s = OpenForm4("UDP")
+                s.Button3.PerformClick()
+                s.TextBox9.Text = (SensorPort + 3).ToString()
+                s.Button4.PerformClick()
+                Assert.True(Saw(157))
+                Assert.False(Saw(169))
             End Sub)
     End Sub
 
@@ -84,6 +135,25 @@ Public Class Form4Tests
                 Assert.True(Saw(183))
                 Assert.Equal("7.5", s.TextBox4.Text)
                 Assert.True(s.Button4.Visible)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Study_PortThatWillNotOpenOrSensorThatNeverAccepts_EndsWithTheButtonsShown()
+        Run(Sub()
+                Dim s = OpenForm4("UDP")
+                s.RadioButton1.Checked = True
+                s.ComboBox1.Text = Path.Combine(Folder, "no-such-port")
+                s.Button6.PerformClick()
+                Assert.False(Saw(183))
+                Assert.True(s.Button4.Visible AndAlso s.RadioButton3.Visible)
+
+                Device(SensorPort, Function(c) "5")
+                s.RadioButton3.Checked = True
+                s.Button6.PerformClick()
+                Assert.True(Saw(180))
+                Assert.False(Saw(183))
+                Assert.True(s.Button4.Visible AndAlso s.RadioButton3.Visible)
             End Sub)
     End Sub
 
@@ -118,6 +188,32 @@ Public Class Form4Tests
     End Sub
 
     <Fact>
+    Public Sub LiveView_StartRightAfterStop_AndStopAfterSwitchingToUdp_LeaveTheSerialLineUsable()
+        Run(Sub()
+                Sensor(Reading("1", 72, 16))
+                Dim s = OpenForm4("UDP")
+                s.RadioButton1.Checked = True
+                s.ComboBox1.Text = Path.Combine(Folder, "A")
+                Dim moves = Function()
+                                Dim x0 = Field(s, "x_after")
+                                Return Pump(Function() Not Field(s, "x_after").Equals(x0))
+                            End Function
+                s.Button2.PerformClick()
+                Assert.True(moves())
+                s.Button2.PerformClick()
+                s.Button2.PerformClick()
+                Assert.True(moves())
+                s.RadioButton3.Checked = True
+                s.Button2.PerformClick()
+                Assert.False(s.SerialPort1.IsOpen)
+                s.RadioButton1.Checked = True
+                s.Button2.PerformClick()
+                Assert.True(moves())
+                s.Button2.PerformClick()
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub SliderAndBox_FollowEachOther_BoxOutsideTheRangeIsRefused()
         Run(Sub()
                 Dim s = OpenForm4("")
@@ -135,7 +231,7 @@ Public Class Form4Tests
     End Sub
 
     <Fact>
-    Public Sub EmptyIpBoxAndPlaceholdersLeftInTheBoxes_AreCaught()
+    Public Sub EmptyIpBoxPlaceholdersAndNonNumericPorts_AreCaught()
         Run(Sub()
                 Dim s = OpenForm4("")
                 s.RadioButton3.Checked = True
@@ -151,6 +247,11 @@ Public Class Form4Tests
                 s.Button2.PerformClick()
                 Assert.True(Saw(147))
                 Assert.Equal(Lang(148), s.Button2.Text)
+                s.RadioButton3.Checked = True
+                s.TextBox9.Text = SensorPort.ToString()
+                s.TextBox1.Text = "abc"
+                s.Button4.PerformClick()
+                Assert.True(Saw(152))
             End Sub)
     End Sub
 
@@ -164,6 +265,16 @@ Public Class Form4Tests
                 Assert.False(Saw(165))
                 Assert.Equal("0", s.Check_String2(""))
                 Assert.True(Saw(165))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TryRead_OnAClosedPort_ShowsOneErrorAndReturnsNothingRead()
+        Run(Sub()
+                Dim s = OpenForm4("")
+                Boxes.Clear()
+                Assert.Equal("", s.Try_Read())
+                Assert.Single(Boxes)
             End Sub)
     End Sub
 End Class
