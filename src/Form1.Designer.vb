@@ -35,7 +35,7 @@ Partial Class Form1
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
         Me.OperationToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.startToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.stopoolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.stopToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.configToolStripMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.endToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.LangToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -159,7 +159,7 @@ Partial Class Form1
         '
         'OperationToolStripMenuItem
         '
-        Me.OperationToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.startToolStripMenuItem, Me.stopoolStripMenuItem, Me.configToolStripMenu, Me.endToolStripMenuItem})
+        Me.OperationToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.startToolStripMenuItem, Me.stopToolStripMenuItem, Me.configToolStripMenu, Me.endToolStripMenuItem})
         Me.OperationToolStripMenuItem.Font = New System.Drawing.Font("メイリオ", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.OperationToolStripMenuItem.Name = "OperationToolStripMenuItem"
         Me.OperationToolStripMenuItem.Size = New System.Drawing.Size(115, 32)
@@ -171,12 +171,12 @@ Partial Class Form1
         Me.startToolStripMenuItem.Size = New System.Drawing.Size(122, 32)
         Me.startToolStripMenuItem.Text = "開始"
         '
-        'stopoolStripMenuItem
+        'stopToolStripMenuItem
         '
-        Me.stopoolStripMenuItem.Name = "stopoolStripMenuItem"
-        Me.stopoolStripMenuItem.Size = New System.Drawing.Size(122, 32)
-        Me.stopoolStripMenuItem.Text = "停止"
-        Me.stopoolStripMenuItem.Visible = False
+        Me.stopToolStripMenuItem.Name = "stopToolStripMenuItem"
+        Me.stopToolStripMenuItem.Size = New System.Drawing.Size(122, 32)
+        Me.stopToolStripMenuItem.Text = "停止"
+        Me.stopToolStripMenuItem.Visible = False
         '
         'configToolStripMenu
         '
@@ -310,7 +310,7 @@ Partial Class Form1
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
     Friend WithEvents OperationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents startToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents stopoolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents stopToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents configToolStripMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents endToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Button3 As System.Windows.Forms.Button

@@ -264,7 +264,7 @@ Public Class Form1
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
         startToolStripMenuItem.Visible = False
-        stopoolStripMenuItem.Visible = True
+        stopToolStripMenuItem.Visible = True
         configToolStripMenu.Visible = False
         endToolStripMenuItem.Visible = False
         LangToolStripMenuItem.Visible = False
@@ -472,13 +472,13 @@ Public Class Form1
         Log.WriteLine(msg_36 + "," + msg_37 + " ," + msg_38 + "," + msg_39)
         '通信方法を判別
         If IP_FLG = 1 Then
-            IP_TUSHIN()
+            IP_TSUSHIN()
         End If
         If IP_FLG = 0 Then
-            SRIAL_TSUSHIN()
+            SERIAL_TSUSHIN()
         End If
         If IP_FLG = 2 Then
-            UDP_TUSHIN()
+            UDP_TSUSHIN()
         End If
     End Function
 
@@ -486,7 +486,7 @@ Public Class Form1
     ''' If the previous TCP run is still finishing its cancel, only msg_40 is shown and nothing
     ''' starts.
     ''' </summary>
-    Function IP_TUSHIN()
+    Function IP_TSUSHIN()
 
         Dim IPaddress As String
         Dim PortNumber As Integer
@@ -509,7 +509,7 @@ Public Class Form1
     ''' <summary>
     ''' Same guard as the TCP start, for the UDP worker.
     ''' </summary>
-    Function UDP_TUSHIN()
+    Function UDP_TSUSHIN()
 
         Dim result As String
 
@@ -531,7 +531,7 @@ Public Class Form1
     ''' opened in the worker. RunWorkerAsync throws InvalidOperationException if the previous run is
     ''' still busy.
     ''' </summary>
-    Function SRIAL_TSUSHIN()
+    Function SERIAL_TSUSHIN()
         '       SerialPortオープン
         SerialPort1.PortName = ComboBox13Text
         SerialPort1.BaudRate = 57600    ' 通信速度(600, 1200, 2400, 4800, 9600, 14400, 19200, 38400, 57600, 115200,)
@@ -551,7 +551,7 @@ Public Class Form1
 
     Private Sub 開始ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles startToolStripMenuItem.Click
         startToolStripMenuItem.Visible = False
-        stopoolStripMenuItem.Visible = True
+        stopToolStripMenuItem.Visible = True
         configToolStripMenu.Visible = False
         endToolStripMenuItem.Visible = False
         Risho_Mail_Flg = 0
@@ -565,7 +565,7 @@ Public Class Form1
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         startToolStripMenuItem.Visible = True
-        stopoolStripMenuItem.Visible = False
+        stopToolStripMenuItem.Visible = False
         configToolStripMenu.Visible = True
         endToolStripMenuItem.Visible = True
         LangToolStripMenuItem.Visible = True
@@ -574,9 +574,9 @@ Public Class Form1
         teishi()
 
     End Sub
-    Private Sub 停止ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles stopoolStripMenuItem.Click
+    Private Sub 停止ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles stopToolStripMenuItem.Click
         startToolStripMenuItem.Visible = True
-        stopoolStripMenuItem.Visible = False
+        stopToolStripMenuItem.Visible = False
         configToolStripMenu.Visible = True
         endToolStripMenuItem.Visible = True
         LangToolStripMenuItem.Visible = True
@@ -1207,8 +1207,8 @@ Public Class Form1
         Dim sec_asal As Integer
         Dim sec_now As Integer
 
-        Dim kokyuijo_sec As Integer
-        Dim kokyuika_sec As Integer
+        Dim kokyuijo_shikii As Integer
+        Dim kokyuika_shikii As Integer
         Dim tall_min As Integer
         Dim tall_sec As Integer
         Dim asal_min As Integer
@@ -1242,10 +1242,8 @@ Public Class Form1
             sec_asal = (kokyu_ika_min * 60) + kokyu_ika_min_sec
         End If
 
-        ' The names cross over: kokyuijo_sec holds the KOKYU_IKA threshold and kokyuika_sec holds
-        ' the KOKYU_IJO threshold.
-        kokyuijo_sec = Integer.Parse(TextBox18Text)
-        kokyuika_sec = Integer.Parse(TextBox19Text)
+        kokyuika_shikii = Integer.Parse(TextBox18Text)
+        kokyuijo_shikii = Integer.Parse(TextBox19Text)
 
         If Not TextBox3.Text = "" Then
             ' A non-numeric reading throws FormatException here; "072" parses as 72.
@@ -1257,13 +1255,13 @@ Public Class Form1
         '呼吸異常
 
         If Not sec_tall = 0 Then
-            If kokyuika_sec <= sec_now Then
+            If kokyuijo_shikii <= sec_now Then
                 Try_Kokyu_ijo = "3"
                 Exit Function
             End If
         End If
         If Not sec_asal = 0 Then
-            If kokyuijo_sec >= sec_now Then
+            If kokyuika_shikii >= sec_now Then
                 Try_Kokyu_ijo = "4"
                 Exit Function
             End If
@@ -1279,10 +1277,8 @@ Public Class Form1
     ''' </summary>
     Function Try_Myaku_ijo() As String
 
-        Dim myaku_min As Integer
-        Dim myaku_sec As Integer
-        Dim mikan_min As Integer
-        Dim mikan_sec As Integer
+        Dim myakuijo_shikii As Integer
+        Dim myakuika_shikii As Integer
 
         Dim tall_min As Integer
         Dim tall_sec As Integer
@@ -1311,11 +1307,8 @@ Public Class Form1
         End If
         sec_asal = asal_min * 60 + asal_sec
 
-        ' From here on, asal_sec and tall_sec no longer hold seconds. They are reused for the
-        ' MYAKU_IJO and MYAKU_IKA thresholds, and the durations are already in sec_tall and
-        ' sec_asal.
-        asal_sec = Integer.Parse(TextBox20Text)
-        tall_sec = Integer.Parse(TextBox21Text)
+        myakuijo_shikii = Integer.Parse(TextBox20Text)
+        myakuika_shikii = Integer.Parse(TextBox21Text)
 
         If Not TextBox2.Text = "" Then
             sec_now = Integer.Parse(TextBox2.Text)
@@ -1325,14 +1318,14 @@ Public Class Form1
         End If
 
         If Not sec_tall = 0 Then
-            If asal_sec <= sec_now Then
+            If myakuijo_shikii <= sec_now Then
                 Try_Myaku_ijo = "1"
                 Exit Function
             End If
         End If
 
         If Not sec_asal = 0 Then
-            If tall_sec >= sec_now Then
+            If myakuika_shikii >= sec_now Then
                 Try_Myaku_ijo = "2"
                 Exit Function
             End If
@@ -2250,6 +2243,7 @@ Public Class Form1
 
     End Function
     Function chkUDP()
+        Dim myaku As String
         Dim kokyu As String
         Dim risho As String
 
@@ -2275,11 +2269,11 @@ Public Class Form1
                 TextBox1.Text = risho
             End If
 
-            kokyu = Return_X.Substring(1, 3)
-            If kokyu = "000" Then
+            myaku = Return_X.Substring(1, 3)
+            If myaku = "000" Then
                 If myaku_work > 3 Then       '前の値と現在値が０なら
                     myaku_work = myaku_work + 1
-                    TextBox2.Text = kokyu
+                    TextBox2.Text = myaku
                     TextBox2.Update()
                 Else
                     myaku_work = myaku_work + 1
@@ -2287,24 +2281,24 @@ Public Class Form1
 
             Else
                 myaku_work = 0
-                TextBox2.Text = kokyu
+                TextBox2.Text = myaku
                 TextBox2.Update()
 
             End If
 
-            risho = Return_X.Substring(4, 3)
-            If risho = "000" Then
+            kokyu = Return_X.Substring(4, 3)
+            If kokyu = "000" Then
                 If kokyu_work > 3 Then      ' 異常が３回続いてたら記録開始する
 
                     kokyu_work = kokyu_work + 1
-                    TextBox3.Text = risho
+                    TextBox3.Text = kokyu
                     TextBox3.Update()
                 Else
                     kokyu_work = kokyu_work + 1
                 End If
             Else
                 kokyu_work = 0
-                TextBox3.Text = risho
+                TextBox3.Text = kokyu
                 TextBox3.Update()
             End If
 
@@ -2604,10 +2598,10 @@ Public Class Form1
         Me.Button1.Font = New Font("MS UI Gothic", fontsize)
 
         '停止
-        Me.stopoolStripMenuItem.Text = Mid(msg_String(62), 4)
+        Me.stopToolStripMenuItem.Text = Mid(msg_String(62), 4)
         Me.Button2.Text = Mid(msg_String(62), 4)
         fontsize = msg_String(62).Substring(0, 2)
-        Me.stopoolStripMenuItem.Font = New Font("MS UI Gothic", fontsize)
+        Me.stopToolStripMenuItem.Font = New Font("MS UI Gothic", fontsize)
         Me.Button2.Font = New Font("MS UI Gothic", fontsize)
 
         '終了

@@ -473,7 +473,7 @@ Partial Public Class Form4
 
     Function Lang_set(ByVal filename As String)
 
-        Dim CF As String
+        Dim line As String
         Dim counter As Integer
 
         ' current_Lang holds the file name, not a language code.
@@ -482,10 +482,10 @@ Partial Public Class Form4
         'ファイルを読み込む
         counter = 1
         While sr.Peek() >= 0 '文字数チェック
-            CF = sr.ReadLine()
-            ' Mid(CF, 10) drops the first nine characters, e.g. "123456789Text" gives "Text"; a
+            line = sr.ReadLine()
+            ' Mid(line, 10) drops the first nine characters, e.g. "123456789Text" gives "Text"; a
             ' line shorter than ten characters gives "".
-            msg_String(counter) = Mid(CF, 10)
+            msg_String(counter) = Mid(line, 10)
             counter = counter + 1
         End While
         sr.Close()
