@@ -207,7 +207,6 @@ Public Class Form1
 
         ' CurrentLANG書き込み
         Dim cfs As New System.IO.StreamReader(".\currentlang.txt", System.Text.Encoding.UTF8)
-        Dim line As String = String.Empty
         Dim CurrentLanFlg As String = ""
         Dim readstr As String
 
@@ -282,13 +281,10 @@ Public Class Form1
     ''' ReadLine return Nothing, and the following Replace throws.
     ''' </summary>
     Function kaishi()
-        Dim config_flg As String
         backcolor_flg = "BLUE"
 
         Dim cfs As New System.IO.StreamReader(".\config.txt", System.Text.Encoding.GetEncoding("utf-8"))
-        Dim line As String = String.Empty
         Dim Readstr As String
-        Dim ComboBox13Text0 As String
         '通信方法
         Readstr = cfs.ReadLine()
         ' Any value other than COM, IP or UDP keeps 0, which starts serial monitoring.
@@ -488,12 +484,6 @@ Public Class Form1
     ''' </summary>
     Function IP_TSUSHIN()
 
-        Dim IPaddress As String
-        Dim PortNumber As Integer
-        Dim arrByteWrite() As Byte
-        Dim arrByteRead() As Byte
-        Dim strResReadData As String
-
         If BackgroundWorker2.IsBusy Then
             Application.DoEvents()
             MsgBox(msg_40)
@@ -510,8 +500,6 @@ Public Class Form1
     ''' Same guard as the TCP start, for the UDP worker.
     ''' </summary>
     Function UDP_TSUSHIN()
-
-        Dim result As String
 
         Application.DoEvents()
         If BackgroundWorker3.IsBusy Then
@@ -588,8 +576,6 @@ Public Class Form1
     ''' Reports that still arrive are ignored because Button2 is hidden.
     ''' </summary>
     Function teishi()
-
-        Dim result As String
 
         Stopflg = 1
 
@@ -701,7 +687,7 @@ Public Class Form1
             stringResult = wc.DownloadString(Wadr)
             '返ってきた文字列から特定の文字列までを切り取る
             Dim strFind As String = "MIOWHSW1"
-            Dim intFind As Integer = Integer.Parse(stringResult.IndexOf(strFind))
+            Dim intFind As Integer = stringResult.IndexOf(strFind)
             Dim siji_res As Single
             ' Skips the 8 name characters and 2 more, then reads 5. For example, in "MIOWHSW1
             ' V5.300" it reads "5.300".
@@ -720,8 +706,6 @@ Public Class Form1
     ''' </summary>
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        Dim result As String
-
 
         LangConfigCHK()
         visibleset()
@@ -730,7 +714,6 @@ Public Class Form1
 
         File.Delete(".\configlog.txt")
         Dim cfs As New System.IO.StreamReader(".\config.txt", System.Text.Encoding.GetEncoding("utf-8"))
-        Dim line As String = String.Empty
         Dim Readerstr As String
         '通信方法
         Readerstr = cfs.ReadLine()
@@ -876,8 +859,6 @@ Public Class Form1
         Readerstr = Readerstr.Replace("Mail_CC2:", "")
         TextBox25Text = Readerstr
 
-        line = line + a + Environment.NewLine
-
         cfs.Close()
 
     End Sub
@@ -946,23 +927,16 @@ Public Class Form1
         e As System.ComponentModel.DoWorkEventArgs) _
         Handles BackgroundWorker1.DoWork
 
-        Dim result As String
-        Dim strReadData As String '読み込んだデータ
         Dim sendmsg As String
 
-        Dim risho_min As Integer
         Dim risho_sec As Integer
         Dim kokyu_min As Integer
-        Dim kokyu_sec As Integer
-        Dim kokyu_set As Integer
         Dim kokyu_tall As Integer
-        Dim rihyon As Integer
         Dim chakusho_kaisu As Integer
 
         Dim reval As Integer
         Dim myakuijo_kaisu As Integer
         Dim myakuika_kaisu As Integer
-        Dim Tryret As Integer
 
         Try
             'シリアルポートのオープン
@@ -1193,11 +1167,6 @@ Public Class Form1
     ''' </summary>
     Function Try_Kokyu_ijo() As String
 
-        Dim com_min As Integer
-        Dim com_sec As Integer
-        Dim kikan_min As Integer
-        Dim kikan_sec As Integer
-
         Dim kokyu_min As Integer
         Dim kokyu_min_sec As Integer
         Dim kokyu_ika_min As Integer
@@ -1209,14 +1178,6 @@ Public Class Form1
 
         Dim kokyuijo_shikii As Integer
         Dim kokyuika_shikii As Integer
-        Dim tall_min As Integer
-        Dim tall_sec As Integer
-        Dim asal_min As Integer
-        Dim asal_sec As Integer
-        Dim set_min As Integer
-        Dim set_sec As Integer
-        Dim Kokyu_Ijo_Flg As Integer
-        Dim Kokyu_Ika_Flg As Integer
 
         If Not ComboBox2Text = "" Then
             kokyu_min = Integer.Parse(ComboBox2Text)
@@ -1463,7 +1424,6 @@ Public Class Form1
 
         Dim tall_sec As Integer
         Dim asal_sec As Integer
-        Dim sec_now As Integer
 
         If FLG = 1 Then
             Return (1)
@@ -1521,7 +1481,6 @@ Public Class Form1
 
         Dim tall_sec As Integer
         Dim asal_sec As Integer
-        Dim sec_now As Integer
 
 
         If FLG = 1 Then
@@ -1640,7 +1599,6 @@ Public Class Form1
         MsgBox(msg_34, MsgBoxStyle.OkOnly, msg_35)
         ' CurrentLANGの書き込み
         Dim cfs As New System.IO.StreamReader(".\currentlang.txt", System.Text.Encoding.UTF8)
-        Dim line As String = String.Empty
         Dim CurrentLanFlg As String = ""
         Dim readstr As String
 
@@ -1799,33 +1757,17 @@ Public Class Form1
         e As System.ComponentModel.DoWorkEventArgs) _
         Handles BackgroundWorker2.DoWork
 
-        Dim result As String
-        Dim strResReadData As String '読み込んだデータ
-        Dim sendmsg As String
-
-        Dim risho_min As Integer
         Dim risho_sec As Integer
         Dim kokyu_min As Integer
-        Dim kokyu_sec As Integer
-        Dim kokyu_set As Integer
         Dim kokyu_tall As Integer
-        Dim rihyon As Integer
         Dim chakusho_kaisu As Integer
 
         Dim reval As Integer
         Dim myakuijo_kaisu As Integer
         Dim myakuika_kaisu As Integer
 
-        Dim IPaddress As String
-        Dim TcpPortNo As Integer
-        Dim arrByteWrite() As Byte
-        Dim arrByteRead() As Byte
-
-        IPaddress = IPAddressText  ''接続先のIPアドレス
-        TcpPortNo = PortNo
-
         If cnt_sck = 0 Then
-            objSck.Connect(IPaddress, TcpPortNo)
+            objSck.Connect(IPAddressText, PortNo)  ''接続先のIPアドレス
             objStm = objSck.GetStream
             cnt_sck = 1
         End If
@@ -1956,7 +1898,7 @@ Public Class Form1
                     '受信
                     objStm.Read(arrByteRead, 0, arrByteRead.GetLength(0))
                     'ASCIIコードをstringに変換する
-                    strResReadData = System.Text.Encoding.GetEncoding("us-ascii").GetString(arrByteRead)
+                    strResReadData = enc.GetString(arrByteRead)
                     Exit Do
                 End If
                 y = y + 1
@@ -2036,7 +1978,6 @@ Public Class Form1
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         Timer_Cnt = 0
         Dim cfs As New System.IO.StreamReader(".\gain.ini", System.Text.Encoding.GetEncoding("utf-8"))
-        Dim line As String = String.Empty
         Dim strCommand As String
         'ファイルの読み込み行
         strCommand = cfs.ReadLine()
@@ -2088,24 +2029,14 @@ Public Class Form1
     e As System.ComponentModel.DoWorkEventArgs) _
     Handles BackgroundWorker3.DoWork
 
-        Dim result As String
-        Dim strResReadData As String '読み込んだデータ
-        Dim sendmsg As String
-
-        Dim risho_min As Integer
         Dim risho_sec As Integer
         Dim kokyu_min As Integer
-        Dim kokyu_sec As Integer
-        Dim kokyu_set As Integer
         Dim kokyu_tall As Integer
-        Dim rihyon As Integer
         Dim chakusho_kaisu As Integer
 
         Dim reval As Integer
         Dim myakuijo_kaisu As Integer
         Dim myakuika_kaisu As Integer
-
-        Dim reval1 As String
 
         ' "W000" goes out as one datagram and waits for a reply, because only exactly "000" skips
         ' the read.
@@ -2204,27 +2135,21 @@ Public Class Form1
     ''' PortNo, the same port number TCP uses.
     ''' </summary>
     Function Try_UDP(sendMsg) As String
-        '        自ノードのポートNo
         Dim enc As System.Text.Encoding = System.Text.Encoding.ASCII
-        Dim LocalPortNo As Integer
         Dim udpc As Net.Sockets.UdpClient
-        Dim ipAdd As String
-        Dim port As Integer
         Dim destep As Net.IPEndPoint
         Dim arrByteWrite() As Byte
         Dim arrByteRead() As Byte
         Dim strResReadData As String
-        LocalPortNo = UDPPortNo
-        udpc = New Net.Sockets.UdpClient(LocalPortNo)
+        '        自ノードのポートNo
+        udpc = New Net.Sockets.UdpClient(UDPPortNo)
         udpc.Client.ReceiveTimeout = 1000
-        ipAdd = IPAddressText
-        port = PortNo
 
         '       バイナリ変換
         arrByteWrite = enc.GetBytes(sendMsg)
 
         'データを送信する
-        udpc.Send(arrByteWrite, arrByteWrite.Length, ipAdd, port)
+        udpc.Send(arrByteWrite, arrByteWrite.Length, IPAddressText, PortNo)
         If sendMsg <> "000" Then            ' エコーデータの読み込み
             destep = Nothing
             ' Receive waits 1 s at most, as the serial link does; with no datagram by then the
@@ -2464,10 +2389,8 @@ Public Class Form1
     ''' first empty line. A line without a comma throws IndexOutOfRangeException.
     ''' </summary>
     Function LangConfigCHK()
-        Dim CfgLang As String
 
         Dim cfs As New System.IO.StreamReader(".\currentlang.txt", System.Text.Encoding.UTF8)
-        Dim line As String = String.Empty
 
         Dim langline() As String
         Dim langitem() As String
@@ -2491,8 +2414,6 @@ Public Class Form1
             End If
 
             langitem = readstr.Split(",")
-            Dim langline1 As String
-            langline1 = langitem(0)
             LangToolStripMenuItem.DropDownItems.Add(langitem(0))
 
         End While
@@ -2655,7 +2576,6 @@ Public Class Form1
         Dim cfs As New System.IO.StreamReader(".\currentlang.txt", System.Text.Encoding.UTF8)
 
         '行単位で読み込む
-        Dim line As String = String.Empty
         readstr = cfs.ReadLine()
         ' ファイルがなくなるまで繰り返し読む
         While Not Microsoft.VisualBasic.IsNothing((readstr))

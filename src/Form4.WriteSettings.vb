@@ -10,7 +10,7 @@ Partial Public Class Form4
     ''' Returns "0" only when a gain box is empty; every other exit returns Nothing.
     ''' </summary>
     Public Function Config_write(COM_System) As String
-        Dim HWval0, HWval1, HWval2, HWval3, HWval4, HWval5, HWval_G1, HWval_G2, Value As String
+        Dim HWval0, HWval1, HWval2, HWval3, HWval4, HWval_G1, HWval_G2, Value As String
         Dim Set_Cmd As String
         logput(Date.Now & ", Config_Write開始 ,")
         'チェック
