@@ -1509,8 +1509,7 @@ Public Class Form1
             Mail_Txt = msg_53
             Call Mail_Send(TextBox10Text, TextBox11Text)
             backcolor_flg = "RED"
-            ' The string "1" is converted to the Integer return value.
-            Return ("1")
+            Return (1)
 
         ElseIf asal_sec <= Myaku_Ika_Flg And FLG <> 2 And asal_sec <> 0 Then
             Mail_Txt = msg_54
@@ -2404,7 +2403,7 @@ Public Class Form1
         readstr = readstr.Replace("CurretLANG:", "")
         langline = readstr.Split(",")
 
-        While Not Microsoft.VisualBasic.IsNothing((readstr))
+        While Not Microsoft.VisualBasic.IsNothing(readstr)
             'ファイルの読み込み行
             readstr = cfs.ReadLine()
 
@@ -2578,7 +2577,7 @@ Public Class Form1
         '行単位で読み込む
         readstr = cfs.ReadLine()
         ' ファイルがなくなるまで繰り返し読む
-        While Not Microsoft.VisualBasic.IsNothing((readstr))
+        While Not Microsoft.VisualBasic.IsNothing(readstr)
 
             'ファイルの読み込み行
             readstr = cfs.ReadLine()

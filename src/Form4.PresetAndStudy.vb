@@ -33,10 +33,10 @@ Partial Public Class Form4
                 COM_System = "SERIAL"
                 SerialPort1.PortName = ComboBox1.Text           'COMポートの設定
                 SerialPort1.BaudRate = 57600                    'ボーレートの設定
-                SerialPort1.Parity = 0
+                SerialPort1.Parity = Parity.None
                 SerialPort1.DataBits = 8
-                SerialPort1.StopBits = 1
-                SerialPort1.Handshake = 0
+                SerialPort1.StopBits = StopBits.One
+                SerialPort1.Handshake = Handshake.None
                 SerialPort1.Encoding = Encoding.UTF8
             End If
         ElseIf RadioButton3.Checked = True Then
@@ -100,8 +100,7 @@ Partial Public Class Form4
         MsgBox(msg_String(171), MsgBoxStyle.OkOnly, msg_String(172))
 
         Dim result As Integer = MsgBox(msg_String(173), MsgBoxStyle.OkCancel, msg_String(174))
-        ' A return of 2 is MsgBoxResult.Cancel.
-        If result = 2 Then
+        If result = MsgBoxResult.Cancel Then
             Exit Sub
         End If
 
@@ -123,10 +122,10 @@ Partial Public Class Form4
 
         SerialPort1.PortName = ComboBox1.Text           'COMポートの設定
         SerialPort1.BaudRate = 57600               'ボーレートの設定
-        SerialPort1.Parity = 0
+        SerialPort1.Parity = Parity.None
         SerialPort1.DataBits = 8
-        SerialPort1.StopBits = 1
-        SerialPort1.Handshake = 0
+        SerialPort1.StopBits = StopBits.One
+        SerialPort1.Handshake = Handshake.None
         SerialPort1.Encoding = Encoding.UTF8
 
         ' Open is not wrapped in Try here, so an invalid or busy port name raises out of the
@@ -147,7 +146,7 @@ Partial Public Class Form4
         txbuf = "g"
         Return_X = "2"
         Return_X = Try_RS232C(txbuf)
-        s = "00111281281251250100100400400750800750800000" & Chr(13)
+        s = "00111281281251250100100400400750800750800000" & vbCr
         txbuf = s
         Return_X = Try_RS232C(txbuf)
         ' Sends the same buffer up to 50 more times; a reply made of one to six "1" characters
@@ -203,10 +202,10 @@ Partial Public Class Form4
                 COM_System = "SERIAL"
                 SerialPort1.PortName = ComboBox1.Text           'COMポートの設定
                 SerialPort1.BaudRate = 57600                    'ボーレートの設定
-                SerialPort1.Parity = 0
+                SerialPort1.Parity = Parity.None
                 SerialPort1.DataBits = 8
-                SerialPort1.StopBits = 1
-                SerialPort1.Handshake = 0
+                SerialPort1.StopBits = StopBits.One
+                SerialPort1.Handshake = Handshake.None
                 SerialPort1.Encoding = Encoding.UTF8
             End If
         ElseIf RadioButton3.Checked = True Then

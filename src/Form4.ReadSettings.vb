@@ -103,7 +103,7 @@ Partial Public Class Form4
         End While
 
         ' "2" has length 1, so the loop body runs at least once.
-        Return_X = CStr(2)
+        Return_X = "2"
         id_no_txt = "p"
 
         cnt = 0
@@ -158,20 +158,20 @@ Partial Public Class Form4
         ' 15, 21, 24, 27 and 61, and four-character hex fields run from 30 to 53. CInt throws on a
         ' non-digit field and drops leading zeros, so "007" shows as "7".
         If Return_X.Length = 64 Then
-            TextBox10.Text = CInt((Return_X.Substring(3, 3)))
-            TextBox11.Text = CInt((Return_X.Substring(6, 3)))
-            TextBox15.Text = CInt((Return_X.Substring(12, 3)))
-            TextBox19.Text = CInt((Return_X.Substring(15, 3)))
-            TextBox23.Text = CInt((Return_X.Substring(21, 3)))
-            TextBox27.Text = CInt((Return_X.Substring(24, 3)))
-            TextBox31.Text = CInt((Return_X.Substring(27, 3)))
-            TextBox25.Text = hex_change((Return_X.Substring(30, 4)))
-            TextBox29.Text = hex_change((Return_X.Substring(34, 4)))
-            TextBox3.Text = hex_change((Return_X.Substring(38, 4)))
-            TextBox13.Text = hex_change((Return_X.Substring(42, 4)))
-            TextBox17.Text = hex_change((Return_X.Substring(46, 4)))
-            TextBox21.Text = hex_change((Return_X.Substring(50, 4)))
-            TextBox32.Text = CInt((Return_X.Substring(61, 3)))
+            TextBox10.Text = CInt(Return_X.Substring(3, 3))
+            TextBox11.Text = CInt(Return_X.Substring(6, 3))
+            TextBox15.Text = CInt(Return_X.Substring(12, 3))
+            TextBox19.Text = CInt(Return_X.Substring(15, 3))
+            TextBox23.Text = CInt(Return_X.Substring(21, 3))
+            TextBox27.Text = CInt(Return_X.Substring(24, 3))
+            TextBox31.Text = CInt(Return_X.Substring(27, 3))
+            TextBox25.Text = hex_change(Return_X.Substring(30, 4))
+            TextBox29.Text = hex_change(Return_X.Substring(34, 4))
+            TextBox3.Text = hex_change(Return_X.Substring(38, 4))
+            TextBox13.Text = hex_change(Return_X.Substring(42, 4))
+            TextBox17.Text = hex_change(Return_X.Substring(46, 4))
+            TextBox21.Text = hex_change(Return_X.Substring(50, 4))
+            TextBox32.Text = CInt(Return_X.Substring(61, 3))
 
 
         End If
@@ -227,8 +227,8 @@ Partial Public Class Form4
             ' Two digits at offset 45 give the whole part, and the digits at 47 and 49 form a
             ' decimal. For "03", "2" and "5" the sum is 3 + 2.5 = 5.5. CSng reads the period by
             ' the current culture.
-            int_set = CSng((Return_X.Substring(45, 2)))
-            speed_set = CSng((Return_X.Substring(47, 1) + "." + Return_X.Substring(49, 1)))
+            int_set = CSng(Return_X.Substring(45, 2))
+            speed_set = CSng(Return_X.Substring(47, 1) + "." + Return_X.Substring(49, 1))
             TextBox24.Text = CStr(int_set + speed_set)
 
             ' A value over 10 stops the read. config_read_err sends "u" and waits 25 seconds, and
@@ -243,8 +243,8 @@ Partial Public Class Form4
             ' event, so the text box is not rewritten.
             TrackBar5.Value = CInt(CSng(TextBox24.Text) * 2)
 
-            int_set = CSng((Return_X.Substring(51, 2)))
-            speed_set = CSng((Return_X.Substring(53, 1) + "." + Return_X.Substring(55, 1)))
+            int_set = CSng(Return_X.Substring(51, 2))
+            speed_set = CSng(Return_X.Substring(53, 1) + "." + Return_X.Substring(55, 1))
             TextBox28.Text = CStr(int_set + speed_set)
 
             If CDbl(TextBox28.Text) > 10 Then
@@ -363,10 +363,10 @@ Partial Public Class Form4
         hex3 = CStr(hex.Substring(2, 1))
         hex4 = CStr(hex.Substring(3, 1))
 
-        h11 = CInt(hex_int(hex1))
-        h12 = CInt(hex_int(hex2))
-        h13 = CInt(hex_int(hex3))
-        h14 = CInt(hex_int(hex4))
+        h11 = hex_int(hex1)
+        h12 = hex_int(hex2)
+        h13 = hex_int(hex3)
+        h14 = hex_int(hex4)
 
         ' Weights 4096, 256, 16 and 1 make the four characters one 16-bit value. Digit values 0,
         ' 1, 15 and 4 give 256 + 240 + 4 = 500.
