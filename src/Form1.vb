@@ -89,10 +89,6 @@ Public Class Form1
     ''' </summary>
     Dim objSck As New TcpClient
     Dim objStm As NetworkStream
-    Dim ns As NetworkStream
-    Dim client As TcpClient
-    Dim listener As TcpListener
-    Dim tcp As TcpClient
     Dim cnt_sck As Integer
     Dim Timer_Cnt As Integer
     ''' <summary>
@@ -929,9 +925,9 @@ Public Class Form1
 
         Dim sendmsg As String
 
-        Dim risho_sec As Integer
-        Dim kokyu_min As Integer
-        Dim kokyu_tall As Integer
+        Dim risho_kaisu As Integer
+        Dim kokyuijo_kaisu As Integer
+        Dim kokyuika_kaisu As Integer
         Dim chakusho_kaisu As Integer
 
         Dim reval As Integer
@@ -988,14 +984,14 @@ Public Class Form1
                 reval = 0
                 reval = Try_Risho()
                 If reval = 1 Then
-                    risho_sec = risho_sec + 1
+                    risho_kaisu = risho_kaisu + 1
                     chakusho_kaisu = 0
                 ElseIf reval = 2 Then
                     chakusho_kaisu = chakusho_kaisu + 1
-                    risho_sec = 0
+                    risho_kaisu = 0
                 End If
 
-                Risho_Mail_Flg = Try_Risho_Mail(risho_sec, Risho_Mail_Flg)
+                Risho_Mail_Flg = Try_Risho_Mail(risho_kaisu, Risho_Mail_Flg)
 
 
                 If ComboBox7Text <> "0" Or ComboBox8Text <> "0" Then
@@ -1007,21 +1003,21 @@ Public Class Form1
             reval = Try_Kokyu_ijo()
             If reval = 3 Then
                 If ComboBox2Text <> "0" Or ComboBox5Text <> "0" Then
-                    kokyu_min = kokyu_min + 1
+                    kokyuijo_kaisu = kokyuijo_kaisu + 1
                 End If
 
-                kokyu_tall = 0
+                kokyuika_kaisu = 0
             ElseIf reval = 4 Then
                 If ComboBox3Text <> "0" Or ComboBox6Text <> "0" Then
-                    kokyu_tall = kokyu_tall + 1
+                    kokyuika_kaisu = kokyuika_kaisu + 1
                 End If
 
-                kokyu_min = 0
+                kokyuijo_kaisu = 0
             ElseIf reval = 0 Then
-                kokyu_min = 0
-                kokyu_tall = 0
+                kokyuijo_kaisu = 0
+                kokyuika_kaisu = 0
             End If
-            KoKyu_Mail_Flg = Try_KokyuIjo_Mail(kokyu_min, kokyu_tall, KoKyu_Mail_Flg)
+            KoKyu_Mail_Flg = Try_KokyuIjo_Mail(kokyuijo_kaisu, kokyuika_kaisu, KoKyu_Mail_Flg)
 
             reval = Try_Myaku_ijo()
             If reval = 1 Then
@@ -1415,7 +1411,7 @@ Public Class Form1
     ''' (Chakusho_Mail_Flg 1) and a count that has reached the set time. For example, 0 min 20 s
     ''' means 20 passes.
     ''' </summary>
-    Function Try_KokyuIjo_Mail(Kokyu_Ijo_Flg, Kokyu_Ika_Flg, FLG) As Integer
+    Function Try_KokyuIjo_Mail(Kokyu_Ijo_Kaisu, Kokyu_Ika_Kaisu, FLG) As Integer
 
         Dim kokyu_min As Integer
         Dim kokyu_sec As Integer
@@ -1449,14 +1445,14 @@ Public Class Form1
         asal_sec = (kokyuika_min * 60) + kokyuika_sec
 
 
-        ' Kokyu_Ijo_Flg carries the high-breath pass count. The non-zero test keeps a 0 s setting
-        ' from mailing, because 0 <= 0 would otherwise be true.
-        If tall_sec <= Kokyu_Ijo_Flg And FLG <> 1 And Chakusho_Mail_Flg = 1 And Kokyu_Ijo_Flg <> 0 Then
+        ' The non-zero test keeps a 0 s setting from mailing, because 0 <= 0 would otherwise be
+        ' true.
+        If tall_sec <= Kokyu_Ijo_Kaisu And FLG <> 1 And Chakusho_Mail_Flg = 1 And Kokyu_Ijo_Kaisu <> 0 Then
             Mail_Txt = msg_51
             backcolor_flg = "RED"
             Call Mail_Send(TextBox7Text, TextBox8Text)
             Return (1)
-        ElseIf asal_sec <= Kokyu_Ika_Flg And FLG <> 2 And Chakusho_Mail_Flg = 1 And Kokyu_Ika_Flg <> 0 Then
+        ElseIf asal_sec <= Kokyu_Ika_Kaisu And FLG <> 2 And Chakusho_Mail_Flg = 1 And Kokyu_Ika_Kaisu <> 0 Then
             Mail_Txt = msg_52
             backcolor_flg = "RED"
             Call Mail_Send(TextBox13Text, TextBox16Text)
@@ -1473,11 +1469,11 @@ Public Class Form1
     ''' bed state. A duration of 0 is kept from mailing by the tall_sec &lt;&gt; 0 and asal_sec
     ''' &lt;&gt; 0 tests.
     ''' </summary>
-    Function Try_Myakuijo_Mail(Myaku_Ijo_Flg, Myaku_Ika_Flg, FLG) As Integer
+    Function Try_Myakuijo_Mail(Myaku_Ijo_Kaisu, Myaku_Ika_Kaisu, FLG) As Integer
         Dim myaku_min As Integer
         Dim myaku_sec As Integer
-        Dim myakuijo_min As Integer
-        Dim myakuijo_sec As Integer
+        Dim myakuika_min As Integer
+        Dim myakuika_sec As Integer
 
         Dim tall_sec As Integer
         Dim asal_sec As Integer
@@ -1498,20 +1494,20 @@ Public Class Form1
         End If
         tall_sec = (myaku_min * 60) + myaku_sec
         If Not ComboBox10Text = "" Then
-            myakuijo_min = Integer.Parse(ComboBox10Text)
+            myakuika_min = Integer.Parse(ComboBox10Text)
         End If
         If Not ComboBox12Text = "" Then
-            myakuijo_sec = Integer.Parse(ComboBox12Text)
+            myakuika_sec = Integer.Parse(ComboBox12Text)
         End If
-        asal_sec = (myakuijo_min * 60) + myakuijo_sec
+        asal_sec = (myakuika_min * 60) + myakuika_sec
 
-        If tall_sec <= Myaku_Ijo_Flg And FLG <> 1 And tall_sec <> 0 Then
+        If tall_sec <= Myaku_Ijo_Kaisu And FLG <> 1 And tall_sec <> 0 Then
             Mail_Txt = msg_53
             Call Mail_Send(TextBox10Text, TextBox11Text)
             backcolor_flg = "RED"
             Return (1)
 
-        ElseIf asal_sec <= Myaku_Ika_Flg And FLG <> 2 And asal_sec <> 0 Then
+        ElseIf asal_sec <= Myaku_Ika_Kaisu And FLG <> 2 And asal_sec <> 0 Then
             Mail_Txt = msg_54
             Call Mail_Send(TextBox14Text, TextBox17Text)
             backcolor_flg = "RED"
@@ -1756,9 +1752,9 @@ Public Class Form1
         e As System.ComponentModel.DoWorkEventArgs) _
         Handles BackgroundWorker2.DoWork
 
-        Dim risho_sec As Integer
-        Dim kokyu_min As Integer
-        Dim kokyu_tall As Integer
+        Dim risho_kaisu As Integer
+        Dim kokyuijo_kaisu As Integer
+        Dim kokyuika_kaisu As Integer
         Dim chakusho_kaisu As Integer
 
         Dim reval As Integer
@@ -1811,15 +1807,15 @@ Public Class Form1
             risho = Try_Risho()
             If ComboBox1Text <> "0" Or ComboBox4Text <> "0" Then
                 If risho = 1 Then
-                    risho_sec = risho_sec + 1
+                    risho_kaisu = risho_kaisu + 1
                     chakusho_kaisu = 0
                 End If
-                Risho_Mail_Flg = Try_Risho_Mail(risho_sec, Risho_Mail_Flg)
+                Risho_Mail_Flg = Try_Risho_Mail(risho_kaisu, Risho_Mail_Flg)
             End If
             If ComboBox7Text <> "0" Or ComboBox8Text <> "0" Then
                 If risho = 2 Then
                     chakusho_kaisu = chakusho_kaisu + 1
-                    risho_sec = 0
+                    risho_kaisu = 0
                 End If
                 Chakusho_Mail_Flg = Try_Chakusho_Mail(chakusho_kaisu, Chakusho_Mail_Flg)
             End If
@@ -1830,18 +1826,18 @@ Public Class Form1
             ' other way round; both reset only on a normal reading.
             If reval = 3 Then   ''―呼吸異常判定処理
                 If ComboBox2Text <> "0" Or ComboBox5Text <> "0" Then
-                    kokyu_min = kokyu_min + 1
+                    kokyuijo_kaisu = kokyuijo_kaisu + 1
                 End If
             ElseIf reval = 4 Then  ''―呼吸異常時間以下判定処理
                 If ComboBox3Text <> "0" Or ComboBox6Text <> "0" Then
-                    kokyu_tall = kokyu_tall + 1
+                    kokyuika_kaisu = kokyuika_kaisu + 1
                 End If
             ElseIf reval = 0 Then  ''―呼吸正常判定処理
-                kokyu_min = 0
-                kokyu_tall = 0
+                kokyuijo_kaisu = 0
+                kokyuika_kaisu = 0
             End If
 
-            KoKyu_Mail_Flg = Try_KokyuIjo_Mail(kokyu_min, kokyu_tall, KoKyu_Mail_Flg)
+            KoKyu_Mail_Flg = Try_KokyuIjo_Mail(kokyuijo_kaisu, kokyuika_kaisu, KoKyu_Mail_Flg)
 
             reval = Try_Myaku_ijo()
 
@@ -2028,9 +2024,9 @@ Public Class Form1
     e As System.ComponentModel.DoWorkEventArgs) _
     Handles BackgroundWorker3.DoWork
 
-        Dim risho_sec As Integer
-        Dim kokyu_min As Integer
-        Dim kokyu_tall As Integer
+        Dim risho_kaisu As Integer
+        Dim kokyuijo_kaisu As Integer
+        Dim kokyuika_kaisu As Integer
         Dim chakusho_kaisu As Integer
 
         Dim reval As Integer
@@ -2068,17 +2064,17 @@ Public Class Form1
             risho = Try_Risho()
             If (ComboBox1Text <> "" And ComboBox1Text <> "0") Or ComboBox4Text <> "0" Then
                 If risho = 1 Then
-                    risho_sec = risho_sec + 1
+                    risho_kaisu = risho_kaisu + 1
                     chakusho_kaisu = 0
                 End If
 
-                Risho_Mail_Flg = Try_Risho_Mail(risho_sec, Risho_Mail_Flg)
+                Risho_Mail_Flg = Try_Risho_Mail(risho_kaisu, Risho_Mail_Flg)
             End If
 
             If ComboBox7Text <> "0" Or ComboBox8Text <> "0" Then
                 If risho = 2 Then
                     chakusho_kaisu = chakusho_kaisu + 1
-                    risho_sec = 0
+                    risho_kaisu = 0
                 End If
                 Chakusho_Mail_Flg = Try_Chakusho_Mail(chakusho_kaisu, Chakusho_Mail_Flg)
             End If
@@ -2087,19 +2083,19 @@ Public Class Form1
             reval = Try_Kokyu_ijo()
             If reval = 3 Then   ''―呼吸異常判定処理
                 If ComboBox2Text <> "0" Or ComboBox5Text <> "0" Then
-                    kokyu_min = kokyu_min + 1
+                    kokyuijo_kaisu = kokyuijo_kaisu + 1
                 End If
 
             ElseIf reval = 4 Then  ''―呼吸異常時間以下判定処理
                 If ComboBox3Text <> "0" Or ComboBox6Text <> "0" Then
-                    kokyu_tall = kokyu_tall + 1
+                    kokyuika_kaisu = kokyuika_kaisu + 1
                 End If
             ElseIf reval = 0 Then  ''―呼吸正常判定処理
-                kokyu_min = 0
-                kokyu_tall = 0
+                kokyuijo_kaisu = 0
+                kokyuika_kaisu = 0
             End If
 
-            KoKyu_Mail_Flg = Try_KokyuIjo_Mail(kokyu_min, kokyu_tall, KoKyu_Mail_Flg)
+            KoKyu_Mail_Flg = Try_KokyuIjo_Mail(kokyuijo_kaisu, kokyuika_kaisu, KoKyu_Mail_Flg)
 
             reval = Try_Myaku_ijo()
             If reval = 1 Then

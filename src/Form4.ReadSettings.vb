@@ -14,10 +14,8 @@ Partial Public Class Form4
     ' 備考     : なし
     '-----------------------------------------------------------------------------
     Public Function Config_read(COM_System) As String
-        Dim light_txt As String
-        Dim speed_txt As String
-        Dim id_no_txt As String
-        Dim speed_set As Single
+        Dim Set_Cmd As String
+        Dim dec_set As Single
         Dim int_set As Single
 
         ' No path assigns a return value, so callers always get Nothing.
@@ -56,41 +54,41 @@ Partial Public Class Form4
         ' Each send starts from "2", which is overwritten only when COM_System is "SERIAL" or
         ' "UDP".
         Return_X = "2"
-        light_txt = "0"
+        Set_Cmd = "0"
 
         If COM_System = "SERIAL" Then
-            Return_X = Try_RS232C(light_txt)
+            Return_X = Try_RS232C(Set_Cmd)
         ElseIf COM_System = "UDP" Then
-            Return_X = Try_UDP(light_txt)
+            Return_X = Try_UDP(Set_Cmd)
         End If
-        logput(System.DateTime.Now + "," + Return_X + ", Config_read ," + light_txt)
+        logput(System.DateTime.Now + "," + Return_X + ", Config_read ," + Set_Cmd)
 
-        speed_txt = "W020"
+        Set_Cmd = "W020"
         Return_X = "2"
 
         If COM_System = "SERIAL" Then
-            Return_X = Try_RS232C(speed_txt)
+            Return_X = Try_RS232C(Set_Cmd)
         ElseIf COM_System = "UDP" Then
-            Return_X = Try_UDP(speed_txt)
+            Return_X = Try_UDP(Set_Cmd)
         End If
 
-        id_no_txt = "020"
+        Set_Cmd = "020"
         Return_X = "2"
 
         If COM_System = "SERIAL" Then
-            Return_X = Try_RS232C(id_no_txt)
+            Return_X = Try_RS232C(Set_Cmd)
         ElseIf COM_System = "UDP" Then
-            Return_X = Try_UDP(id_no_txt)
+            Return_X = Try_UDP(Set_Cmd)
         End If
 
         '応答があるまで待つ
         While (Return_X <> "0" And Return_X <> "1")
             If COM_System = "SERIAL" Then
-                Return_X = Try_RS232C(id_no_txt)
+                Return_X = Try_RS232C(Set_Cmd)
             ElseIf COM_System = "UDP" Then
-                Return_X = Try_UDP(id_no_txt)
+                Return_X = Try_UDP(Set_Cmd)
             End If
-            logput(System.DateTime.Now + "," + Return_X + ", Config_read ," + id_no_txt)
+            logput(System.DateTime.Now + "," + Return_X + ", Config_read ," + Set_Cmd)
             If COM_System = "SERIAL" Then
                 Return_X = Try_RS232C("0")
             ElseIf COM_System = "UDP" Then
@@ -104,7 +102,7 @@ Partial Public Class Form4
 
         ' "2" has length 1, so the loop body runs at least once.
         Return_X = "2"
-        id_no_txt = "p"
+        Set_Cmd = "p"
 
         cnt = 0
 
@@ -117,7 +115,7 @@ Partial Public Class Form4
             If cnt > 120 Then
 
                 MsgBox(msg_String(157) + "120", , msg_String(158))
-                logput(System.DateTime.Now + "," + Return_X + ", Config_read ," + id_no_txt)
+                logput(System.DateTime.Now + "," + Return_X + ", Config_read ," + Set_Cmd)
 
                 '異常終了
                 Dim sw8 As New IO.StreamWriter(".\Err.ini", True, System.Text.Encoding.GetEncoding("utf-8"))
@@ -137,11 +135,11 @@ Partial Public Class Form4
             End If
 
             If COM_System = "SERIAL" Then
-                Return_X = Try_RS232C(id_no_txt)
+                Return_X = Try_RS232C(Set_Cmd)
             Else
-                Return_X = Try_UDP(id_no_txt)
+                Return_X = Try_UDP(Set_Cmd)
             End If
-            logput(System.DateTime.Now + "," + Return_X + ", Config_read ," + id_no_txt)
+            logput(System.DateTime.Now + "," + Return_X + ", Config_read ," + Set_Cmd)
             If Return_X.Length <> 64 Then
 
                 If COM_System = "SERIAL" Then
@@ -178,14 +176,14 @@ Partial Public Class Form4
 
 
         Return_X = "2"
-        id_no_txt = "M"
+        Set_Cmd = "M"
 
         If COM_System = "SERIAL" Then
-            Return_X = Try_RS232C(id_no_txt)
+            Return_X = Try_RS232C(Set_Cmd)
         ElseIf COM_System = "UDP" Then
-            Return_X = Try_UDP(id_no_txt)
+            Return_X = Try_UDP(Set_Cmd)
         End If
-        logput(System.DateTime.Now + "," + Return_X + ", Config_read ," + id_no_txt)
+        logput(System.DateTime.Now + "," + Return_X + ", Config_read ," + Set_Cmd)
 
 
         ' VB names ignore case, so Cnt is the same counter as cnt above.
@@ -210,11 +208,11 @@ Partial Public Class Form4
             End If
 
             If COM_System = "SERIAL" Then
-                Return_X = Try_RS232C(id_no_txt)
+                Return_X = Try_RS232C(Set_Cmd)
             ElseIf COM_System = "UDP" Then
-                Return_X = Try_UDP(id_no_txt)
+                Return_X = Try_UDP(Set_Cmd)
             End If
-            logput(System.DateTime.Now + "," + Return_X + ", Config_read ," + id_no_txt)
+            logput(System.DateTime.Now + "," + Return_X + ", Config_read ," + Set_Cmd)
 
             ' With a 500 ms pause per try, 120 tries hold the form for at least one minute. This
             ' runs on the UI thread from Button3_Click.
@@ -228,8 +226,8 @@ Partial Public Class Form4
             ' decimal. For "03", "2" and "5" the sum is 3 + 2.5 = 5.5. CSng reads the period by
             ' the current culture.
             int_set = CSng(Return_X.Substring(45, 2))
-            speed_set = CSng(Return_X.Substring(47, 1) + "." + Return_X.Substring(49, 1))
-            TextBox24.Text = CStr(int_set + speed_set)
+            dec_set = CSng(Return_X.Substring(47, 1) + "." + Return_X.Substring(49, 1))
+            TextBox24.Text = CStr(int_set + dec_set)
 
             ' A value over 10 stops the read. config_read_err sends "u" and waits 25 seconds, and
             ' the remaining fields and the closing log line are skipped.
@@ -244,8 +242,8 @@ Partial Public Class Form4
             TrackBar5.Value = CInt(CSng(TextBox24.Text) * 2)
 
             int_set = CSng(Return_X.Substring(51, 2))
-            speed_set = CSng(Return_X.Substring(53, 1) + "." + Return_X.Substring(55, 1))
-            TextBox28.Text = CStr(int_set + speed_set)
+            dec_set = CSng(Return_X.Substring(53, 1) + "." + Return_X.Substring(55, 1))
+            TextBox28.Text = CStr(int_set + dec_set)
 
             If CDbl(TextBox28.Text) > 10 Then
                 config_read_err(COM_System)
@@ -257,8 +255,8 @@ Partial Public Class Form4
             ' The reply holds a whole part and a hundredths part, and (a*2 + b/50)/2 equals a +
             ' b/100. For "004" then "050", (8 + 1)/2 gives 4.5.
             int_set = Integer.Parse(Return_X.Substring(57, 3)) * 2
-            speed_set = CSng(Integer.Parse(Return_X.Substring(60, 3)) / 50)
-            TextBox4.Text = CStr((int_set + speed_set) / 2)
+            dec_set = CSng(Integer.Parse(Return_X.Substring(60, 3)) / 50)
+            TextBox4.Text = CStr((int_set + dec_set) / 2)
 
             If CDbl(TextBox4.Text) > 10 Then
                 config_read_err(COM_System)
@@ -268,8 +266,8 @@ Partial Public Class Form4
             TrackBar1.Value = CInt(CSng(TextBox4.Text) * 2)
 
             int_set = Integer.Parse(Return_X.Substring(63, 3)) * 2
-            speed_set = CSng(Integer.Parse(Return_X.Substring(66, 3)) / 50)
-            TextBox16.Text = CStr((int_set + speed_set) / 2)
+            dec_set = CSng(Integer.Parse(Return_X.Substring(66, 3)) / 50)
+            TextBox16.Text = CStr((int_set + dec_set) / 2)
 
             If CDbl(TextBox16.Text) > 10 Then
                 config_read_err(COM_System)
@@ -279,8 +277,8 @@ Partial Public Class Form4
             TrackBar3.Value = CInt(CSng(TextBox16.Text) * 2)
 
             int_set = Integer.Parse(Return_X.Substring(69, 3)) * 2
-            speed_set = CSng(Integer.Parse(Return_X.Substring(72, 3)) / 50)
-            TextBox12.Text = CStr((int_set + speed_set) / 2)
+            dec_set = CSng(Integer.Parse(Return_X.Substring(72, 3)) / 50)
+            TextBox12.Text = CStr((int_set + dec_set) / 2)
 
             If CDbl(TextBox12.Text) > 10 Then
                 config_read_err(COM_System)
@@ -290,8 +288,8 @@ Partial Public Class Form4
             TrackBar2.Value = CInt(CSng(TextBox12.Text) * 2)
 
             int_set = Integer.Parse(Return_X.Substring(75, 3)) * 2
-            speed_set = CSng(Integer.Parse(Return_X.Substring(78, 3)) / 50)
-            TextBox20.Text = CStr((int_set + speed_set) / 2)
+            dec_set = CSng(Integer.Parse(Return_X.Substring(78, 3)) / 50)
+            TextBox20.Text = CStr((int_set + dec_set) / 2)
 
             If CDbl(TextBox20.Text) > 10 Then
                 config_read_err(COM_System)
@@ -406,14 +404,14 @@ Partial Public Class Form4
 
         MsgBox(msg_String(162), , msg_String(89))
 
-        Dim light_txt As String
-        light_txt = "u"
+        Dim Set_Cmd As String
+        Set_Cmd = "u"
 
         If COM_System = "SERIAL" Then
-            Return_X = Try_RS232C(light_txt)
+            Return_X = Try_RS232C(Set_Cmd)
             SerialPort1.Close()
         ElseIf COM_System = "UDP" Then
-            Return_X = Try_UDP(light_txt)
+            Return_X = Try_UDP(Set_Cmd)
 
         End If
         ' This blocks the calling thread, here the UI thread, for 25 seconds.
